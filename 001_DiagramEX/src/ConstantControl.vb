@@ -30,7 +30,7 @@ Public Class ConstantControl
         End Set
     End Property
 
-    Private Sub myIconToolStrip_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub myIconToolStrip_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles myIconToolStrip.MouseDown
 
         '***************************************************************
         'starts the move element process - enabled on mouse down

@@ -303,7 +303,7 @@ out:
         ' An empty cell is shown as "= " so it is parsed as a formula rather than as a blank
         ' constant.
         If mystandardformula = "" Then mystandardformula = "= "
-        myRangeAddress = Replace(myrng.Address.ToString, "$", "")
+        myRangeAddress = Strings.Replace(myrng.Address.ToString, "$", "")
         ' The formula list is reset only when the cell address changes; the address is compared
         ' without "$".
         If myDEXUserControl.ToolStripLabelCell.Text <> myrng.Address.ToString.Replace("$", "") Then
@@ -612,7 +612,7 @@ out:
         End If
         ' Every item control is removed and rebuilt from the formula; the toolkit strip stays and
         ' the formula strip is only hidden.
-        For Each myitem In myDEXUserControl.PanelFormula.Controls
+        For Each myitem In New ArrayList(myDEXUserControl.PanelFormula.Controls)
             If myitem.Name <> myDEXUserControl.ToolStripToolkit.Name Then
                 If myitem.Name <> myDEXUserControl.ToolStripFormula.Name Then
                     myDEXUserControl.PanelFormula.Controls.Remove(myitem)
@@ -738,6 +738,71 @@ out:
         redrawDiagramLines(myDEXUserControl.PanelFormula.CreateGraphics)
         SelectContantControl()
     End Sub
+
+    ''' <summary>
+    ''' Adds one diagram item right of the control at index count (row subelement) and returns the
+    ''' new control's index in PanelFormula.Controls. Sequences run 1, 2, ... in order of adding.
+    ''' </summary>
+    Public Function ShowFormulaIcon(ByVal IconName As String, ByVal count As Integer, ByVal subelement As Integer, ByVal value As String, ByVal connect As Boolean) As Integer
+        Dim myitem As Control
+        Dim mytools As IconTools
+        Dim mysequence As Integer = 1
+        Dim myxnode As XmlElement
+        Select Case IconName.ToLower
+            Case "cell.ico"
+                Dim mycell As New CellControl
+                mycell.Text = value
+                AddHandler mycell.MouseDown, AddressOf myDEXUserControl.MyIcon_MouseDown
+                AddHandler mycell.MouseHover, AddressOf myDEXUserControl.MyIcon_MouseHover
+                AddHandler mycell.TextChanged, AddressOf mytextbox_TextChanged
+                myitem = mycell
+                mytools = mycell.myIconToolStrip
+            Case "constant.ico"
+                Dim myconstant As New ConstantControl
+                myconstant.Text = value
+                AddHandler myconstant.MouseDown, AddressOf myDEXUserControl.MyIcon_MouseDown
+                AddHandler myconstant.MouseHover, AddressOf myDEXUserControl.MyIcon_MouseHover
+                AddHandler myconstant.KeyPressed, AddressOf myDEXUserControl.MyIcon_KeyPressed
+                AddHandler myconstant.TextChanged, AddressOf mytextbox_TextChanged
+                myitem = myconstant
+                mytools = myconstant.myIconToolStrip
+            Case "function.ico"
+                Dim myfunction As New FunctionControl
+                myfunction.Text = value
+                AddHandler myfunction.MouseDown, AddressOf myDEXUserControl.MyIcon_MouseDown
+                AddHandler myfunction.MouseHover, AddressOf myDEXUserControl.MyIcon_MouseHover
+                myitem = myfunction
+                mytools = myfunction.myIconToolStrip
+            Case Else
+                Dim myholder As New IconHolder
+                myholder.Image = myDEXUserControl.ImageList32.Images(IconName)
+                AddHandler myholder.MouseDown, AddressOf myDEXUserControl.MyIcon_MouseDown
+                AddHandler myholder.MouseHover, AddressOf myDEXUserControl.MyIcon_MouseHover
+                myitem = myholder
+                mytools = myholder.myIconToolStrip
+        End Select
+        mytools.Text = IconName.Substring(0, IconName.Length - 4)
+        mytools.ParentControl = myitem
+        ' A new Sequence is one above the highest in the diagram, so Start gets 1 and deleted
+        ' items' numbers are never reused by an item still linked to them.
+        For Each myxnode In myxmlformula.FirstChild.ChildNodes
+            mysequence = Max(mysequence, CInt(myxnode.GetAttribute("Sequence")) + 1)
+        Next
+        myitem.Tag = mysequence.ToString
+        myxnode = myxmlformula.CreateElement("Item")
+        myxnode.SetAttribute("Sequence", mysequence)
+        myxnode.SetAttribute("Type", IconName)
+        myxnode.SetAttribute("Value", value)
+        myxnode.SetAttribute("Next", "")
+        If connect And myxmlformula.FirstChild.HasChildNodes Then myxmlformula.FirstChild.LastChild.Attributes("Next").Value = mysequence
+        myxmlformula.FirstChild.AppendChild(myxnode)
+        ' Items sit 30 px apart, leaving room for the arrows, in rows 70 px apart.
+        myitem.Left = 10
+        If count < myDEXUserControl.PanelFormula.Controls.Count Then myitem.Left = myDEXUserControl.PanelFormula.Controls(count).Right + 30
+        myitem.Top = 10 + subelement * 70
+        myDEXUserControl.PanelFormula.Controls.Add(myitem)
+        Return myDEXUserControl.PanelFormula.Controls.IndexOf(myitem)
+    End Function
 
     ''' <summary>
     ''' Focuses the control whose Tag is 2, the item with Sequence 2.
