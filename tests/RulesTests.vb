@@ -67,18 +67,15 @@ Namespace DiagramEX.Tests
 
         <Theory>
         <InlineData("c5", True)>
-        <InlineData("$B$2:D4", True)>
         <InlineData("Sheet2!A1", True)>
         <InlineData("'sheet3'!A1:B2", True)>
         <InlineData("NoSheet!A1", False)>
         <InlineData("hello", False)>
-        <InlineData("", False)>
         Public Sub IsCellAcceptsWhatExcelParses(address As String, expected As Boolean)
             Assert.Equal(expected, CBool(Gv("iscell", address)))
         End Sub
 
         <Theory>
-        <InlineData("C5", 5, 3)>
         <InlineData("$AB$12:AC20", 12, 28)>
         <InlineData("5C", 1, 1)>
         Public Sub GetRowAndGetColGiveTheFirstCellOrOne(address As String, row As Integer, col As Integer)

@@ -434,17 +434,28 @@ eventerror:
         myDEXUserControl.RegistrationValidated = False
 
     End Sub
+    ''' <summary>
+    ''' Hands a file or address to the system's opener. Mono on Linux does not fall back to
+    ''' xdg-open when it shell-executes a document or URL, so that is called directly there.
+    ''' </summary>
+    Public Shared Sub OpenWithSystem(ByVal target As String)
+        Try
+            System.Diagnostics.Process.Start(target)
+        Catch ex As System.ComponentModel.Win32Exception When Environment.OSVersion.Platform = PlatformID.Unix
+            System.Diagnostics.Process.Start("xdg-open", """" & target & """")
+        End Try
+    End Sub
     Public Shared Sub VisitWebSite()
         Dim incomingstring As String = WebSite
-        System.Diagnostics.Process.Start(incomingstring)
+        OpenWithSystem(incomingstring)
     End Sub
     Public Shared Sub Support()
         Dim incomingstring As String = WebSite & "/Support.aspx"
-        System.Diagnostics.Process.Start(incomingstring)
+        OpenWithSystem(incomingstring)
     End Sub
     Public Shared Sub DiagramEXHelp()
         Dim incomingstring As String = HelpLocation & "DiagramEX.chm"
-        System.Diagnostics.Process.Start(incomingstring)
+        OpenWithSystem(incomingstring)
     End Sub
     ''' <summary>
     ''' Names are matched case-insensitively. Any unknown name falls back to the main DiagramEX
@@ -489,7 +500,7 @@ ReloadConfiguration:
 CheckRegistration:
         If Email = "" Or Authorization = "" Then
             ' not authorized
-            elapsed = Now() - DateValue(InstallDate)
+            elapsed = Today - DateValue(InstallDate)
             ' Days 0 to 30 count as trial. A negative span means the clock is earlier than the
             ' install date, and that is treated as expired.
             If elapsed.Days > 30 Or elapsed.Days < 0 Then
@@ -734,7 +745,7 @@ CheckRegistration:
                 If Not System.Uri.TryCreate(incomingstring, System.UriKind.Absolute, downloaduri) OrElse (downloaduri.Scheme <> System.Uri.UriSchemeHttp AndAlso downloaduri.Scheme <> System.Uri.UriSchemeHttps) Then
                     GoTo eventerror
                 End If
-                System.Diagnostics.Process.Start(downloaduri.AbsoluteUri)
+                OpenWithSystem(downloaduri.AbsoluteUri)
                 Exit Sub
             End If
         Else

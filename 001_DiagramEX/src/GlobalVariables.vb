@@ -615,7 +615,7 @@ out:
         For Each myitem In New ArrayList(myDEXUserControl.PanelFormula.Controls)
             If myitem.Name <> myDEXUserControl.ToolStripToolkit.Name Then
                 If myitem.Name <> myDEXUserControl.ToolStripFormula.Name Then
-                    myDEXUserControl.PanelFormula.Controls.Remove(myitem)
+                    myitem.Dispose()
                 Else
                     myitem.Visible = False
                 End If

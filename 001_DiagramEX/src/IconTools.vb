@@ -82,7 +82,7 @@ Public Class IconTools
         ' HelpLocation must end with a path separator, since the file name is appended directly.
         Dim path As String = HelpLocation + "DiagramEX.chm"
 
-        System.Diagnostics.Process.Start(path)
+        DEXUserControl.OpenWithSystem(path)
     End Sub
 
     Private Sub ToolStripMenuItemExcelHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemExcelHelp.Click

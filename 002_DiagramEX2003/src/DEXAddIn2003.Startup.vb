@@ -8,12 +8,13 @@ Partial Public NotInheritable Class DEXAddIn2003
 
         myTaskPanel = New DiagramEX.DEXUserControl
         myFormTaskPane = New FormTaskPane
+        myFormTaskPane.Height = CInt(DiagramEX.DEXUserControl.setupRegistryKey("Height", "200"))
+        myFormTaskPane.Show(New WindowWrapper(New IntPtr(myExcel.Hwnd)))
+        'the pane goes in once its window shows, so Mono paints it (and runs the trial check)
         myTaskPanel.Dock = DockStyle.Fill
         myFormTaskPane.Controls.Add(myTaskPanel)
         myTaskPanel.myParentObject = myFormTaskPane
         myTaskPanel.passExcel = myExcel
-        myFormTaskPane.Height = CInt(DiagramEX.DEXUserControl.setupRegistryKey("Height", "200"))
-        myFormTaskPane.Show(New WindowWrapper(New IntPtr(myExcel.Hwnd)))
 
         'buttons carry captions: a picture needs an IPictureDisp, which Mono cannot make
         Dim bar As Core.CommandBar = myExcel.CommandBars.Add(Name:="DiagramEX", Position:=Core.MsoBarPosition.msoBarTop, Temporary:=True)

@@ -80,10 +80,14 @@ Public Class HostWindow
         Dim statusBar As New StatusStrip
         statusBar.Items.Add(Status)
         Controls.AddRange({Grid, Splitter, New ToolStrip(NameBox, SheetBox), Ribbon, MainMenuStrip, statusBar})
-        ' What the add-in adds goes inside the menus and status bar; a task pane gets the splitter above it.
+        ' What the add-in adds goes inside the menus and status bar; a task pane gets the splitter above it
+        ' and is painted when shown (X11 sends no paint to a control its children cover, Windows does).
         AddHandler ControlAdded, Sub(s, e)
                                      Controls.SetChildIndex(e.Control, 2)
-                                     If TypeOf e.Control Is UserControl Then AddHandler e.Control.VisibleChanged, Sub() Splitter.Visible = e.Control.Visible
+                                     If TypeOf e.Control Is UserControl Then AddHandler e.Control.VisibleChanged, Sub()
+                                                                                                                    Splitter.Visible = e.Control.Visible
+                                                                                                                    e.Control.Invalidate()
+                                                                                                                End Sub
                                  End Sub
         AddHandler Application.Changed, Sub() ShowSheet()
         AddHandler Application.Assistance.HelpShown, Sub(topic) Status.Text = "Excel Help: " & topic
@@ -118,6 +122,15 @@ Public Class HostWindow
                 strip.Items.Add(item)
             Next
             Controls.Add(strip)
+        Next
+    End Sub
+
+    ''' <summary>Paints every window once, as Windows does when Excel's window first shows: X11 skips
+    ''' controls that their children cover, such as the add-in's pane.</summary>
+    Protected Overrides Sub OnShown(e As EventArgs)
+        MyBase.OnShown(e)
+        For Each f As Form In System.Windows.Forms.Application.OpenForms
+            f.Invalidate(True)
         Next
     End Sub
 

@@ -38,6 +38,12 @@ Namespace DiagramEX.Tests
             t.Start()
             ready.WaitOne()
             Invoker = c
+            ' At the end of the run Excel closes (the add-in shuts down) and the UI thread ends, so
+            ' nothing of WinForms is left to the finalizer when the runner unloads the domain.
+            AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() Ui(Sub()
+                                                                          Host?.Close()
+                                                                          Application.ExitThread()
+                                                                      End Sub)
         End Sub
 
         ''' <summary>Runs action on the UI thread and rethrows what it throws.</summary>
@@ -120,6 +126,11 @@ Namespace DiagramEX.Tests
         ''' <summary>What the product handed to the system opener (xdg-open), one entry a call.</summary>
         Public ReadOnly Property Opened As List(Of String)
             Get
+                ' The opener runs as a child process: first let running children (up to 5 s) finish.
+                Dim deadline As Date = Now.AddSeconds(5)
+                Do While Now < deadline AndAlso Directory.GetDirectories("/proc/self/task").Any(Function(t) File.ReadAllText(t & "/children").Trim() <> "")
+                    Thread.Sleep(20)
+                Loop
                 Dim lines() As String = If(File.Exists(OpenedLog), File.ReadAllLines(OpenedLog), New String() {})
                 OpenedList.AddRange(lines.Skip(OpenedRead))
                 OpenedRead = lines.Length
