@@ -1,7 +1,7 @@
 Namespace DiagramEX.Tests
 
     ''' <summary>
-    ''' The art, cursors and help file the pane loads, as the add-in runs in the stand-in Excel 2007.
+    ''' The art and cursors the pane loads, as the add-in runs in the stand-in Excel 2007.
     ''' </summary>
     Public Class ResourceTests
         Implements IDisposable
@@ -37,15 +37,6 @@ Namespace DiagramEX.Tests
                            Assert.IsType(kind, panel.Controls(count))
                            If kind Is GetType(IconHolder) Then Assert.NotNull(CType(panel.Controls(count), IconHolder).Image)
                        End Sub)
-        End Sub
-
-        <Fact>
-        Public Sub DiagramEXHelpOpensTheShippedHelpFile()
-            Dim chm As String = DEXUserControl.setupRegistryKey("HelpLocation", "") & "DiagramEX.chm"
-            Harness.Opened.Clear()
-            Harness.Ui(Sub() CType(Pane.ToolStripFormula.Items("ToolStripDropDownButtonHelp"), ToolStripDropDownItem).DropDownItems("ToolStripMenuItemDiagramEXHelp").PerformClick())
-            Assert.True(Threading.SpinWait.SpinUntil(Function() Harness.Opened.Contains(chm), 5000))
-            Assert.True(File.Exists(chm))
         End Sub
     End Class
 

@@ -744,14 +744,13 @@ out:
     ''' new control's index in PanelFormula.Controls. Sequences run 1, 2, ... in order of adding.
     ''' </summary>
     Public Function ShowFormulaIcon(ByVal IconName As String, ByVal count As Integer, ByVal subelement As Integer, ByVal value As String, ByVal connect As Boolean) As Integer
-        Dim myitem As Control
+        Dim myitem As Object
         Dim mytools As IconTools
         Dim mysequence As Integer = 1
         Dim myxnode As XmlElement
         Select Case IconName.ToLower
             Case "cell.ico"
                 Dim mycell As New CellControl
-                mycell.Text = value
                 AddHandler mycell.MouseDown, AddressOf myDEXUserControl.MyIcon_MouseDown
                 AddHandler mycell.MouseHover, AddressOf myDEXUserControl.MyIcon_MouseHover
                 AddHandler mycell.TextChanged, AddressOf mytextbox_TextChanged
@@ -759,7 +758,6 @@ out:
                 mytools = mycell.myIconToolStrip
             Case "constant.ico"
                 Dim myconstant As New ConstantControl
-                myconstant.Text = value
                 AddHandler myconstant.MouseDown, AddressOf myDEXUserControl.MyIcon_MouseDown
                 AddHandler myconstant.MouseHover, AddressOf myDEXUserControl.MyIcon_MouseHover
                 AddHandler myconstant.KeyPressed, AddressOf myDEXUserControl.MyIcon_KeyPressed
@@ -768,7 +766,6 @@ out:
                 mytools = myconstant.myIconToolStrip
             Case "function.ico"
                 Dim myfunction As New FunctionControl
-                myfunction.Text = value
                 AddHandler myfunction.MouseDown, AddressOf myDEXUserControl.MyIcon_MouseDown
                 AddHandler myfunction.MouseHover, AddressOf myDEXUserControl.MyIcon_MouseHover
                 myitem = myfunction
@@ -800,7 +797,10 @@ out:
         myitem.Left = 10
         If count < myDEXUserControl.PanelFormula.Controls.Count Then myitem.Left = myDEXUserControl.PanelFormula.Controls(count).Right + 30
         myitem.Top = 10 + subelement * 70
+        ' Text is set once the item is in the panel: a FunctionControl sizes itself to its Text
+        ' only after its Load.
         myDEXUserControl.PanelFormula.Controls.Add(myitem)
+        myitem.Text = value
         Return myDEXUserControl.PanelFormula.Controls.IndexOf(myitem)
     End Function
 

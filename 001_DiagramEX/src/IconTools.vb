@@ -49,6 +49,10 @@ Public Class IconTools
                     MsgBox("Start and End Icons can not be deleted", , "Delete Error")
                     Exit Sub
                 Else
+                    ' Links into the deleted item are cleared, so validation reports the gap.
+                    For Each other As Xml.XmlNode In myxmlformula.FirstChild.ChildNodes
+                        If other.Attributes("Next").Value = item.Attributes("Sequence").Value Then other.Attributes("Next").Value = ""
+                    Next
                     myxmlformula.FirstChild.RemoveChild(item)
                     Exit For
                 End If
@@ -57,7 +61,7 @@ Public Class IconTools
         Next
 
         'remove control from parent/form control 
-        myactivecontrol.Parent.Controls.Remove(myactivecontrol)
+        myactivecontrol.Dispose()
 
     End Sub
     Public Sub ToolStripMenuItemCellRef_Click(ByVal sender As Object, ByVal e As System.EventArgs)

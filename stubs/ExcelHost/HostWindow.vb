@@ -41,6 +41,7 @@ Public Class HostWindow
         AddHandler Grid.CellFormatting, Sub(s, e)
                                             Dim ci As Integer = Application.ActiveSheet.Cells(e.RowIndex + 1, e.ColumnIndex + 1).Interior.ColorIndex
                                             If ci >= 1 And ci <= 56 Then e.CellStyle.BackColor = Color.FromArgb(255, Color.FromArgb(Palette(ci - 1)))
+                                            If e.CellStyle.BackColor.GetBrightness() < 0.4 Then e.CellStyle.ForeColor = Color.White
                                         End Sub
         AddHandler Grid.CellValuePushed, Sub(s, e)
                                              Try

@@ -20,6 +20,10 @@ Namespace DiagramEX.Tests
             ' Mono keeps user settings under XDG_CONFIG_HOME / XDG_DATA_HOME: a new folder is a new install.
             Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Root, "config"))
             Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.Combine(Root, "data"))
+            ' The product appends file names to AppDomain.BaseDirectory, which ends in "/" for ExcelHost.exe
+            ' but not in the runner's test domain.
+            Dim setup As AppDomainSetup = GetType(AppDomain).GetProperty("SetupInformationNoCopy", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(AppDomain.CurrentDomain)
+            If Not setup.ApplicationBase.EndsWith("/") Then setup.ApplicationBase &= "/"
             Dim bin As String = Path.Combine(Root, "bin")
             Directory.CreateDirectory(bin)
             File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "printf '%s\n' ""$*"" >> '" & OpenedLog & "'" & vbLf)
@@ -41,7 +45,7 @@ Namespace DiagramEX.Tests
             ' At the end of the run Excel closes (the add-in shuts down) and the UI thread ends, so
             ' nothing of WinForms is left to the finalizer when the runner unloads the domain.
             AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() Ui(Sub()
-                                                                          Host?.Close()
+                                                                          If Host?.Visible Then Host.Close()
                                                                           Application.ExitThread()
                                                                       End Sub)
         End Sub
