@@ -16,19 +16,22 @@ Namespace DiagramEX.Tests
         <InlineData(False, 2)>
         <InlineData(True, 1)>
         Public Sub RibbonToggleHidesWithTheNoticeUntilTickedAndShowsAgain(tick As Boolean, notices As Integer)
-            DEXUserControl.updateRegistryKey("HideDoNotShow", "False")
-            Pane.HideDoNotShow = "False"
             Dim shown As New List(Of String)
-            For Each visible In {False, True, False, True}
-                shown.AddRange(Harness.Dialogs(Sub() Host.Ribbon.Items("toggleDiagramEX").PerformClick(),
-                                               Function(f)
-                                                   CType(f.Controls.Find("CheckBoxDoNotShow", True)(0), CheckBox).Checked = tick
-                                                   CType(f.Controls.Find("ButtonOk", True)(0), Button).PerformClick()
-                                                   Return True
-                                               End Function))
-                Harness.Ui(Sub() Assert.Equal(visible, Pane.Visible))
-            Next
-            Assert.Equal(Enumerable.Repeat("Hiding DiagramEX | ", notices), shown)
+            Try
+                For Each visible In {False, True, False, True}
+                    shown.AddRange(Harness.Dialogs(Sub() Host.Ribbon.Items("toggleDiagramEX").PerformClick(),
+                                                   Function(f)
+                                                       CType(f.Controls.Find("CheckBoxDoNotShow", True)(0), CheckBox).Checked = tick
+                                                       CType(f.Controls.Find("ButtonOk", True)(0), Button).PerformClick()
+                                                       Return True
+                                                   End Function))
+                    Harness.Ui(Sub() Assert.Equal(visible, Pane.Visible))
+                Next
+                Assert.Equal(Enumerable.Repeat("Hiding DiagramEX | ", notices), shown)
+            Finally
+                Pane.HideDoNotShow = DEXUserControl.updateRegistryKey("HideDoNotShow", "False")
+                Harness.Dialogs(Sub() Pane.myParentObject.Visible = True)
+            End Try
         End Sub
 
         ''' <summary>The host's splitter sets the docked pane's height; the next start reads it back.</summary>
@@ -51,20 +54,25 @@ Namespace DiagramEX.Tests
             Dim tsv As String = Path.GetTempFileName()
             File.WriteAllText(tsv, "=1+2")
             Harness.Ui(Sub()
-                           Dim book As Excel.Workbook = Xl.ActiveWorkbook
-                           Xl.Range("C3").Formula = "=C1*2"
-                           Xl.Range("C3").Select()
-                           Select Case change
-                               Case "new workbook" : Xl.Workbooks.Add()
-                               Case "opened workbook" : Xl.Workbooks.Open(tsv)
-                               Case "new sheet" : book.Worksheets.Add()
-                               Case Else
-                                   Xl.Workbooks.Add()
-                                   Xl.Range("D4").Select()
-                                   book.Activate()
-                           End Select
-                           Assert.Equal(Xl.ActiveCell.Address.Replace("$", ""), Pane.ToolStripLabelCell.Text)
-                           Assert.Equal(If(Xl.ActiveCell.Formula = "", "= ", Xl.ActiveCell.Formula), CType(Pane.Controls.Find("ListViewFormulas", True)(0), ListView).Items(0).Text)
+                           Dim sheet As Excel.Worksheet = Xl.ActiveSheet
+                           Try
+                               Dim book As Excel.Workbook = Xl.Workbooks.Add()
+                               Xl.Range("C3").Formula = "=C1*2"
+                               Xl.Range("C3").Select()
+                               Select Case change
+                                   Case "new workbook" : Xl.Workbooks.Add()
+                                   Case "opened workbook" : Xl.Workbooks.Open(tsv)
+                                   Case "new sheet" : book.Worksheets.Add()
+                                   Case Else
+                                       Xl.Workbooks.Add()
+                                       Xl.Range("D4").Select()
+                                       book.Activate()
+                               End Select
+                               Assert.Equal(Xl.ActiveCell.Address.Replace("$", ""), Pane.ToolStripLabelCell.Text)
+                               Assert.Equal(If(Xl.ActiveCell.Formula = "", "= ", Xl.ActiveCell.Formula), CType(Pane.Controls.Find("ListViewFormulas", True)(0), ListView).Items(0).Text)
+                           Finally
+                               sheet.Activate()
+                           End Try
                        End Sub)
         End Sub
 

@@ -44,10 +44,13 @@ Namespace DiagramEX.Tests
             Invoker = c
             ' At the end of the run Excel closes (the add-in shuts down) and the UI thread ends, so
             ' nothing of WinForms is left to the finalizer when the runner unloads the domain.
-            AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() Ui(Sub()
-                                                                          If Host?.Visible Then Host.Close()
-                                                                          Application.ExitThread()
-                                                                      End Sub)
+            AddHandler AppDomain.CurrentDomain.DomainUnload, Sub()
+                                                                 Ui(Sub()
+                                                                        If Host?.Visible Then Host.Close()
+                                                                        Application.ExitThread()
+                                                                    End Sub)
+                                                                 Directory.Delete(Root, True)
+                                                             End Sub
         End Sub
 
         ''' <summary>Runs action on the UI thread and rethrows what it throws.</summary>
@@ -89,12 +92,14 @@ Namespace DiagramEX.Tests
         ''' <summary>
         ''' Runs action on the UI thread; each modal window opened meanwhile goes to the next answer, which
         ''' fills or clicks it and closes it (returning False leaves it to be closed with Cancel, or No).
-        ''' Returns "caption | message" of each dialog in order.
+        ''' An answer that throws has its dialog closed likewise and its exception thrown once the action is
+        ''' done. Returns "caption | message" of each dialog in order.
         ''' </summary>
         Public Function Dialogs(action As Action, ParamArray answers() As Func(Of Form, Boolean)) As List(Of String)
             Dim seen As New List(Of String)
             Dim handled As New List(Of Form)
             Dim done As Boolean = False
+            Dim failure As Exception = Nothing
             Dim arm As Action = Nothing
             arm = Sub()
                       Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
@@ -107,7 +112,13 @@ Namespace DiagramEX.Tests
                                                          handled.Add(f)
                                                          Dim text As Object = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(f)
                                                          seen.Add(f.Text & " | " & text)
-                                                         If seen.Count > answers.Length OrElse Not answers(seen.Count - 1)(f) Then
+                                                         Dim answered As Boolean = False
+                                                         Try
+                                                             answered = seen.Count <= answers.Length AndAlso answers(seen.Count - 1)(f)
+                                                         Catch ex As Exception
+                                                             failure = If(failure, ex) ' thrown after the action, so no dialog is left open
+                                                         End Try
+                                                         If Not answered And Not f.IsDisposed Then
                                                              Dim buttons As Object = f.GetType().GetField("msgbox_buttons", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(f)
                                                              f.DialogResult = If(Equals(buttons, MessageBoxButtons.YesNo), DialogResult.No, DialogResult.Cancel)
                                                          End If
@@ -124,6 +135,7 @@ Namespace DiagramEX.Tests
                        done = True
                    End Try
                End Sub)
+            If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
             Return seen
         End Function
 
