@@ -37,7 +37,7 @@ Namespace DiagramEX.Tests
         End Sub
 
         ''' <summary>
-        ''' Puts start into the pane's first constant, opens its Calculator..., presses keys (their texts,
+        ''' Shows =C1+5 of Sheet1!C3, puts start into its constant, opens its Calculator..., presses keys (their texts,
         ''' space-separated), then button. Returns the number shown on opening and after the keys, and the
         ''' constant's value afterwards.
         ''' </summary>
@@ -45,6 +45,11 @@ Namespace DiagramEX.Tests
             Dim k As ConstantControl = Nothing
             Dim r(2) As String
             Harness.Ui(Sub()
+                           Dim xl = Pane.passExcel
+                           xl.Worksheets(1).Activate()
+                           xl.Range("E5").Select()
+                           xl.Range("C3").Formula = "=C1+5"
+                           xl.Range("C3").Select()
                            k = Pane.Controls.Find("PanelFormula", True)(0).Controls.OfType(Of ConstantControl).First()
                            k.Text = start
                        End Sub)

@@ -32,9 +32,12 @@ Namespace DiagramEX.Tests
             Dim ready As New ManualResetEvent(False)
             Dim c As Control = Nothing ' the thread must not touch this module while its constructor runs
             Dim t As New Thread(Sub()
-                                    c = New Control()
-                                    Dim h As IntPtr = c.Handle
-                                    ready.Set()
+                                    Try ' without a display the tests then fail instead of waiting
+                                        c = New Control()
+                                        Dim h As IntPtr = c.Handle
+                                    Finally
+                                        ready.Set()
+                                    End Try
                                     Application.Run()
                                 End Sub)
             t.SetApartmentState(ApartmentState.STA)
