@@ -21,19 +21,8 @@ Namespace DiagramEX.Tests
                             End Sub)
         End Sub
 
-        ''' <summary>Clicks a tool strip item, reached through the names of the drop-downs above it.</summary>
-        Private Shared Sub Click(strip As ToolStrip, ParamArray names() As String)
-            Dim items As ToolStripItemCollection = strip.Items
-            Dim item As ToolStripItem = Nothing
-            For Each name In names
-                item = items(name)
-                If TypeOf item Is ToolStripDropDownItem Then items = CType(item, ToolStripDropDownItem).DropDownItems
-            Next
-            item.PerformClick()
-        End Sub
-
         Private Sub Help(name As String)
-            Click(Pane.ToolStripFormula, "ToolStripDropDownButtonHelp", name)
+            Tool(Pane, "ToolStripFormula", "ToolStripDropDownButtonHelp", name).PerformClick()
         End Sub
 
         ''' <summary>
@@ -44,21 +33,15 @@ Namespace DiagramEX.Tests
         Private Function Calculate(start As String, keys As String, button As String) As String()
             Dim k As ConstantControl = Nothing
             Dim r(2) As String
+            Harness.Show("C3", "=C1+5")
             Harness.Ui(Sub()
-                           Dim xl = Pane.passExcel
-                           xl.Worksheets(1).Activate()
-                           xl.Range("E5").Select()
-                           xl.Range("C3").Formula = "=C1+5"
-                           xl.Range("C3").Select()
                            k = Pane.Controls.Find("PanelFormula", True)(0).Controls.OfType(Of ConstantControl).First()
                            k.Text = start
                        End Sub)
-            Dim shown = Harness.Dialogs(Sub() Click(CType(k.Controls.Find("ToolStripPicker", True)(0), ToolStrip), "ToolStripDropDownButtonText", "ToolStripMenuItemCalculator"),
+            Dim shown = Harness.Dialogs(Sub() Tool(k, "ToolStripPicker", "ToolStripDropDownButtonText", "ToolStripMenuItemCalculator").PerformClick(),
                                         Function(f)
                                             r(0) = f.Controls("LabelNumber").Text
-                                            For Each key In keys.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
-                                                f.Controls.OfType(Of Button).First(Function(b) b.Text = key).PerformClick()
-                                            Next
+                                            Press(f, keys)
                                             r(1) = f.Controls("LabelNumber").Text
                                             CType(f.Controls(button), Button).PerformClick()
                                             Return True

@@ -15,33 +15,9 @@ Namespace DiagramEX.Tests
         ''' <summary>Gives Sheet1!C3 the formula, selects it and returns the diagram's first item of type T.</summary>
         Private Function Item(Of T As Control)(formula As String) As T
             Dim found As T = Nothing
-            Harness.Ui(Sub()
-                           Xl.Worksheets(1).Activate()
-                           Xl.Range("E5").Select()
-                           Xl.Range("C3").Formula = formula
-                           Xl.Range("C3").Select()
-                           found = Pane.Controls.Find("PanelFormula", True)(0).Controls.OfType(Of T).First()
-                       End Sub)
+            Harness.Show("C3", formula)
+            Harness.Ui(Sub() found = Pane.Controls.Find("PanelFormula", True)(0).Controls.OfType(Of T).First())
             Return found
-        End Function
-
-        ''' <summary>An item of a tool strip inside c, reached through the drop-downs named before it.</summary>
-        Friend Shared Function Tool(c As Control, strip As String, ParamArray names() As String) As ToolStripItem
-            Dim items As ToolStripItemCollection = CType(c.Controls.Find(strip, True)(0), ToolStrip).Items
-            Dim found As ToolStripItem = Nothing
-            For Each n In names
-                found = items(n)
-                If TypeOf found Is ToolStripDropDownItem Then items = CType(found, ToolStripDropDownItem).DropDownItems
-            Next
-            Return found
-        End Function
-
-        ''' <summary>Clicks each button of the form whose Text is one of keys (space-separated), in order.</summary>
-        Private Shared Function Press(f As Form, keys As String) As Boolean
-            For Each key In keys.Split(" "c)
-                f.Controls.OfType(Of Button).First(Function(b) b.Text = key).PerformClick()
-            Next
-            Return True
         End Function
 
         <Theory>

@@ -16,7 +16,7 @@ Namespace DiagramEX.Tests
                                f.Show()
                                f.LabelReference.Text = reference
                                For Each p In parts.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
-                                   ExistingJobsTests.Tool(f, "ToolStripRelAbs", "ToolStripButton" & p).PerformClick()
+                                   Tool(f, "ToolStripRelAbs", "ToolStripButton" & p).PerformClick()
                                Next
                                result = If(f.Controls("ToolStripRelAbs").Visible, f.LabelReference.Text, "-")
                            End Using

@@ -156,6 +156,36 @@ Namespace DiagramEX.Tests
                 Return OpenedList
             End Get
         End Property
+
+        ''' <summary>Gives the cell on Sheet1 the formula and selects it, coming from another cell.</summary>
+        Public Sub Show(address As String, formula As String)
+            Ui(Sub()
+                   Dim xl = Host.Application
+                   xl.Worksheets(1).Activate()
+                   xl.Range("Z50").Select()
+                   xl.Range(address).Formula = formula
+                   xl.Range(address).Select()
+               End Sub)
+        End Sub
+
+        ''' <summary>An item of a tool strip inside c, reached through the drop-downs named before it.</summary>
+        Public Function Tool(c As Control, strip As String, ParamArray names() As String) As ToolStripItem
+            Dim items As ToolStripItemCollection = CType(c.Controls.Find(strip, True)(0), ToolStrip).Items
+            Dim found As ToolStripItem = Nothing
+            For Each n In names
+                found = items(n)
+                If TypeOf found Is ToolStripDropDownItem Then items = CType(found, ToolStripDropDownItem).DropDownItems
+            Next
+            Return found
+        End Function
+
+        ''' <summary>Clicks each button of the form whose Text is one of keys (space-separated), in order.</summary>
+        Public Function Press(f As Form, keys As String) As Boolean
+            For Each key In keys.Split(" "c)
+                f.Controls.OfType(Of Button).First(Function(b) b.Text = key).PerformClick()
+            Next
+            Return True
+        End Function
     End Module
 
 End Namespace
