@@ -50,6 +50,15 @@ Namespace DiagramEX.Tests
         End Sub
 
         <Fact>
+        Public Sub B_ANewWorkbookShowsItsActiveCellAtTheSameAddress()
+            Harness.Show("A1", "=3*2")
+            Harness.Ui(Sub()
+                           Host.Application.Workbooks.Add()
+                           Assert.Equal("= ", CType(Pane.Controls.Find("ListViewFormulas", True)(0), ListView).Items(0).Text)
+                       End Sub)
+        End Sub
+
+        <Fact>
         Public Sub B_SelectingACellPutsItsAddressOnThePane()
             Harness.Ui(Sub() Host.Grid.CurrentCell = Host.Grid(3, 6))
             Harness.Ui(Sub() Assert.Equal("D7", Pane.ToolStripLabelCell.Text))

@@ -56,20 +56,24 @@ Namespace DiagramEX.Tests
             Harness.Ui(Sub()
                            Dim sheet As Excel.Worksheet = Xl.ActiveSheet
                            Try
+                               Dim other As Excel.Workbook = Xl.Workbooks.Add()
                                Dim book As Excel.Workbook = Xl.Workbooks.Add()
-                               Xl.Range("C3").Formula = "=C1*2"
+                               ' The new active cell has the same address, A1, as the one shown.
                                Xl.Range("C3").Select()
+                               Xl.Range("A1").Formula = "=C1*2"
+                               Xl.Range("A1").Select()
                                Select Case change
                                    Case "new workbook" : Xl.Workbooks.Add()
                                    Case "opened workbook" : Xl.Workbooks.Open(tsv)
                                    Case "new sheet" : book.Worksheets.Add()
-                                   Case Else
-                                       Xl.Workbooks.Add()
-                                       Xl.Range("D4").Select()
-                                       book.Activate()
+                                   Case Else : other.Activate()
                                End Select
-                               Assert.Equal(Xl.ActiveCell.Address.Replace("$", ""), Pane.ToolStripLabelCell.Text)
+                               Assert.Equal("A1", Pane.ToolStripLabelCell.Text)
                                Assert.Equal(If(Xl.ActiveCell.Formula = "", "= ", Xl.ActiveCell.Formula), CType(Pane.Controls.Find("ListViewFormulas", True)(0), ListView).Items(0).Text)
+                               ' Selecting the same cell again leaves the diagram as it is.
+                               Dim start = Pane.Controls.Find("PanelFormula", True)(0).Controls(0)
+                               Xl.ActiveCell.Select()
+                               Assert.False(start.IsDisposed)
                            Finally
                                sheet.Activate()
                            End Try

@@ -3,6 +3,10 @@ Imports Microsoft.Office.Interop
 Public Class CellControl
 
     Private Sub CellControl_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Mono raises Load again each time the handle is recreated (setting BorderStyle does);
+        ' Windows raises it once, so later runs are skipped.
+        Static loaded As Boolean
+        If loaded Then Exit Sub Else loaded = True
         Me.Visible = True
         If GlobalVariables.myExcel.Names.Count > 0 Then
             For i As Integer = 0 To GlobalVariables.myExcel.Names.Count - 1
@@ -35,6 +39,9 @@ Public Class CellControl
     ''' Inner parts relay their events with Me as sender, so listeners see the whole control.
     ''' </summary>
     Private Sub MyIcon_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PanelCellHolder.MouseDown, ToolStripTextBoxReference.MouseDown, ToolStripCellRef.MouseDown
+        ' Mono raises the strip's MouseDown for a press on one of its items too, and the drag would
+        ' take the item's click; Windows raises it only off the items, so such a press is left alone.
+        If sender Is ToolStripCellRef AndAlso ToolStripCellRef.GetItemAt(e.Location) IsNot Nothing Then Exit Sub
         RaiseEvent MouseDown(Me, e)
     End Sub
 

@@ -16,6 +16,10 @@ Public Class FunctionControl
         UpdateDiagramFormula("=" & sender.text)
     End Sub
     Private Sub FunctionControl_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' Mono raises Load again each time the handle is recreated (setting BorderStyle does);
+        ' Windows raises it once, so later runs are skipped.
+        Static loaded As Boolean
+        If loaded Then Exit Sub Else loaded = True
         Me.AutoSize = True
         Me.Visible = True
     End Sub

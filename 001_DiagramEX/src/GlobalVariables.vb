@@ -348,9 +348,9 @@ notcell:
     Public Sub reset()
         If FormulaLevel > 0 Then
             FormulaCancel()
-            ' At a nested level the parent formula text is redrawn with a leading "=" and the cell
-            ' is left alone.
-            UpdateDiagramFormula("=" & myDEXUserControl.ListViewFormulas.Items(FormulaLevel).Text.Trim)
+            ' The parent line is redrawn as it reads and the cell is left alone. Only lines of
+            ' nested levels lack the leading "="; level 0 holds the cell's formula with its own.
+            UpdateDiagramFormula(IIf(FormulaLevel = 0, "", "=") & myDEXUserControl.ListViewFormulas.Items(FormulaLevel).Text.Trim)
             Exit Sub
         End If
         ' Clearing the label makes hovercode treat the cell as new and reset the formula list.

@@ -226,6 +226,8 @@ Partial Public NotInheritable Class DEXAddIn2003
             myTaskPanel.passactivecell.Activate()
         Else
 
+            ' A cell of another sheet or workbook is new to the pane, even at the same address.
+            If Not Target.Worksheet Is myTaskPanel.passWorkSheet Then myTaskPanel.ToolStripLabelCell.Text = ""
             ' A repeat selection is skipped only once the label already shows a cell, so the first
             ' selection always fills the pane.
             If myTaskPanel.passactivecell Is Nothing = False And myTaskPanel.ToolStripLabelCell.Text <> "" Then

@@ -217,6 +217,8 @@ Public NotInheritable Class DEXAddIn2007
             DirectCast(myTaskPanel.passWorkSheet, Microsoft.Office.Interop.Excel._Worksheet).Activate()
             myTaskPanel.passactivecell.Activate()
         Else
+            ' A cell of another sheet or workbook is new to the pane, even at the same address.
+            If Not Target.Worksheet Is myTaskPanel.passWorkSheet Then myTaskPanel.ToolStripLabelCell.Text = ""
             If Not myTaskPanel.passactivecell Is Nothing And myTaskPanel.ToolStripLabelCell.Text <> "" Then
                 If Target.Cells.Address(, , Microsoft.Office.Interop.Excel.XlReferenceStyle.xlA1) = myTaskPanel.passactivecell.Cells.Address(, , Microsoft.Office.Interop.Excel.XlReferenceStyle.xlA1) Then
                     Exit Sub
