@@ -9,7 +9,7 @@ mono stubs/UpdateServer/bin/UpdateServer.exe 8532 2.0.0.0 & newer=$!
 # One X server for both runs, used once it has told its display number.
 display=$(mktemp)
 Xvfb -displayfd 3 -screen 0 1280x1024x24 -nolisten tcp 3>"$display" 2>/dev/null & xvfb=$!
-trap 'kill $current $newer $xvfb; rm -f "$display"' EXIT
+trap 'kill $current $newer $xvfb; wait; rm -f "$display"' EXIT
 until [ -s "$display" ]; do kill -0 $xvfb || exit 1; sleep 0.1; done
 export DISPLAY=:$(cat "$display")
 runner=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe
