@@ -6,10 +6,11 @@ cd "$(dirname "$0")/.." || exit 1
 dotnet build DiagramEX.slnx || exit 1
 mono stubs/UpdateServer/bin/UpdateServer.exe 8531 1.0.0.0 & current=$!
 mono stubs/UpdateServer/bin/UpdateServer.exe 8532 2.0.0.0 & newer=$!
-# One X server for both runs, used once it has told its display number.
+# One X server for both runs (-noreset: it refuses connections while it resets after the first run's
+# last client leaves), used once it has told its display number.
 display=$(mktemp)
-Xvfb -displayfd 3 -screen 0 1280x1024x24 -nolisten tcp 3>"$display" 2>/dev/null & xvfb=$!
-trap 'kill $current $newer $xvfb; wait; rm -f "$display"' EXIT
+Xvfb -displayfd 3 -screen 0 1280x1024x24 -nolisten tcp -noreset 3>"$display" 2>/dev/null & xvfb=$!
+trap 'kill $current $newer $xvfb; rm -f "$display"' EXIT
 until [ -s "$display" ]; do kill -0 $xvfb || exit 1; sleep 0.1; done
 export DISPLAY=:$(cat "$display")
 runner=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe

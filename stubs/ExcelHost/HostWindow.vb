@@ -90,6 +90,9 @@ Public Class HostWindow
                                                                                                                     e.Control.Invalidate()
                                                                                                                 End Sub
                                  End Sub
+        ' Mono sets a window's size again from X's late reports, so a quick hide and show of the pane can
+        ' leave the grid sized as when the pane was hidden, over it: each change of size lays out again.
+        AddHandler Grid.Resize, Sub() If IsHandleCreated Then BeginInvoke(New MethodInvoker(AddressOf PerformLayout))
         AddHandler Application.Changed, Sub() ShowSheet()
         AddHandler Application.Assistance.HelpShown, Sub(topic) Status.Text = "Excel Help: " & topic
         ShowSheet()
