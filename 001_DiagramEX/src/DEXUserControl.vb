@@ -65,10 +65,28 @@ Public Class DEXUserControl
     End Sub
 
     ''' <summary>
-    ''' A click on an icon while a connection is pending links the pending icon to this one. The
-    ''' click then starts dragging it.
+    ''' A press drags the icon until the release. The click then selects it, or, while a
+    ''' connection is pending, links the pending icon to this one.
     ''' </summary>
     Public Sub MyIcon_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If e.Button = MouseButtons.Left Then
+            myactivecontrol = sender
+            ' Storing the grab offset lets DragOver and DragDrop keep the icon under the same
+            ' point of the pointer. The drop handlers set it back to zero.
+            offsetX = e.X
+            offsetY = e.Y
+            If HideBubbleHelp = False Then
+                HideBubbleHelp = True
+                redrawDiagramLines(myDEXUserControl.PanelFormula.CreateGraphics())
+            End If
+            ' DoDragDrop does not return until the drop ends, so the drag handlers run before this
+            ' method finishes. Mono gives an icon whose BorderStyle changes new windows and drops a
+            ' release sent to the old ones, so the drag never ended: it now runs before the borders
+            ' below change, and the panel holds the pointer, so a hover that changes them meanwhile
+            ' cannot take the release. Windows ends the drag at the release either way.
+            myDEXUserControl.PanelFormula.Capture = True
+            myDEXUserControl.PanelFormula.DoDragDrop(sender.tag, DragDropEffects.Move)
+        End If
         If newconnecton = False Then
             resetall(sender)
             sender.BorderStyle = BorderStyle.Fixed3D
@@ -86,18 +104,6 @@ Public Class DEXUserControl
                 myactivecontrol = sender
                 redrawDiagramLines(myDEXUserControl.PanelFormula.CreateGraphics())
             End If
-            ' Storing the grab offset lets DragOver and DragDrop keep the icon under the same
-            ' point of the pointer. The drop handlers set it back to zero.
-            offsetX = e.X
-            offsetY = e.Y
-            If HideBubbleHelp = False Then
-                HideBubbleHelp = True
-                redrawDiagramLines(myDEXUserControl.PanelFormula.CreateGraphics())
-            End If
-            ' DoDragDrop does not return until the drop ends, so the drag handlers run before this
-            ' method finishes.
-            myDEXUserControl.PanelFormula.DoDragDrop(sender.tag, DragDropEffects.Move)
-
         End If
     End Sub
 
