@@ -611,7 +611,10 @@ out:
             lastformula = myFormula
         End If
         ' Every item control is removed and rebuilt from the formula; the toolkit strip stays and
-        ' the formula strip is only hidden.
+        ' the formula strip is only hidden. Open item menus are closed first: Mono leaves an
+        ' item's menu on screen when the item is disposed, and its next paint throws; Windows
+        ' disposes the menu with its item.
+        hideIconToolsMenu()
         For Each myitem In New ArrayList(myDEXUserControl.PanelFormula.Controls)
             If myitem.Name <> myDEXUserControl.ToolStripToolkit.Name Then
                 If myitem.Name <> myDEXUserControl.ToolStripFormula.Name Then
