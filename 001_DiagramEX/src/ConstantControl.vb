@@ -52,6 +52,10 @@ Public Class ConstantControl
     ''' </summary>
     Private Sub MyIcon_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TextBoxValue.MouseDown, PanelConstantHolder.MouseDown
         RaiseEvent MouseDown(Me, e)
+        ' The handler gives this control a new border once the press's drag ends. Mono rebuilds a
+        ' UserControl's windows for that, so the box loses the focus that the press gave it; Windows
+        ' keeps it. The box takes it back.
+        If sender Is TextBoxValue Then TextBoxValue.Focus()
     End Sub
 
     Private Sub TextBoxValue_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxValue.TextChanged
