@@ -17,7 +17,7 @@ Public Class HostWindow
     Public ReadOnly Status As New ToolStripStatusLabel
     Private ReadOnly Splitter As New Splitter With {.Dock = DockStyle.Bottom, .Visible = False}
     Private ReadOnly Version As String
-    Private RibbonObject As Object, RibbonXml As New XmlDocument, Syncing As Boolean
+    Private RibbonObject As Object, RibbonXml As New XmlDocument, Syncing As Boolean, Pressed As DataGridView.HitTestInfo
     ' Excel's default palette, ColorIndex 1 to 56.
     Private Shared ReadOnly Palette() As Integer = {&H0, &HFFFFFF, &HFF0000, &HFF00, &HFF, &HFFFF00, &HFF00FF, &HFFFF, &H800000, &H8000, &H80, &H808000, &H800080, &H8080, &HC0C0C0, &H808080, &H9999FF, &H993366, &HFFFFCC, &HCCFFFF, &H660066, &HFF8080, &H66CC, &HCCCCFF, &H80, &HFF00FF, &HFFFF00, &HFFFF, &H800080, &H800000, &H8080, &HFF, &HCCFF, &HCCFFFF, &HCCFFCC, &HFFFF99, &H99CCFF, &HFF99CC, &HCC99FF, &HFFCC99, &H3366FF, &H33CCCC, &H99CC00, &HFFCC00, &HFF9900, &HFF6600, &H666699, &H969696, &H3366, &H339966, &H3300, &H333300, &H993300, &H993366, &H333399, &H333333}
 
@@ -50,7 +50,20 @@ Public Class HostWindow
                                                  MsgBox("There's a problem with this formula.", MsgBoxStyle.Exclamation, "Microsoft Excel")
                                              End Try
                                          End Sub
-        AddHandler Grid.SelectionChanged, Sub() If Not Syncing And Grid.SelectedCells.Count > 0 Then SelectFromGrid()
+        AddHandler Grid.SelectionChanged, Sub() If Not Syncing And Grid.SelectedCells.Count > 0 And MouseButtons = MouseButtons.None Then SelectFromGrid()
+        ' Mono's grid changes its selection in steps while it handles a press, and a drag selects no more
+        ' cells: Excel gets the cells from the pressed one to the released one once the button is up.
+        AddHandler Grid.MouseDown, Sub(s, e) Pressed = Grid.HitTest(e.X, e.Y)
+        AddHandler Grid.MouseUp, Sub(s, e)
+                                     Dim released = Grid.HitTest(e.X, e.Y)
+                                     Syncing = True
+                                     If Pressed?.Type = DataGridViewHitTestType.Cell And released.Type = DataGridViewHitTestType.Cell Then Grid(released.ColumnIndex, released.RowIndex).Selected = True
+                                     Syncing = False
+                                     If Grid.SelectedCells.Count > 0 Then SelectFromGrid()
+                                 End Sub
+        ' Mono lays a tool strip's text box out at the preferred width of the box inside (a few pixels), where
+        ' Windows keeps the item's width.
+        NameBox.TextBox.MinimumSize = New Size(100, 0)
         AddHandler NameBox.KeyDown, Sub(s, e)
                                         If e.KeyCode <> Keys.Enter Then Return
                                         Try
@@ -183,12 +196,14 @@ Public Class HostWindow
         Syncing = False
     End Sub
 
-    ''' <summary>Selects the grid's selection in Excel, which raises SheetSelectionChange.</summary>
+    ''' <summary>Selects the grid's selection in Excel, which raises SheetSelectionChange, unless Excel
+    ''' has it already.</summary>
     Private Sub SelectFromGrid()
         Dim cells = Grid.SelectedCells.Cast(Of DataGridViewCell)()
         Dim sheet As Worksheet = Application.ActiveSheet
-        sheet.Range(sheet.Cells(cells.Min(Function(x) x.RowIndex) + 1, cells.Min(Function(x) x.ColumnIndex) + 1).Address & ":" &
-                    sheet.Cells(cells.Max(Function(x) x.RowIndex) + 1, cells.Max(Function(x) x.ColumnIndex) + 1).Address).Select()
+        Dim target As Range = sheet.Range(sheet.Cells(cells.Min(Function(x) x.RowIndex) + 1, cells.Min(Function(x) x.ColumnIndex) + 1).Address & ":" &
+                    sheet.Cells(cells.Max(Function(x) x.RowIndex) + 1, cells.Max(Function(x) x.ColumnIndex) + 1).Address)
+        If target.Address <> Application.Selection.Address Then target.Select()
     End Sub
 
     Private Function RuntimeService(serviceType As Type) As Object Implements IRuntimeServiceProvider.GetService
