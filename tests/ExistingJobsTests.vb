@@ -74,18 +74,23 @@ Namespace DiagramEX.Tests
             Return k.Text
         End Function
 
-        <Fact>
-        Public Sub CalendarHandsTheChosenDateBackAndCancelKeepsTheOld()
+        <Theory>
+        <InlineData("")>
+        <InlineData("en-GB")>
+        Public Sub CalendarHandsTheChosenDateBackAndCancelKeepsTheOld(culture As String)
+            ' The year and month lists keep the day, also where dates are written day first.
             Dim k = Item(Of ConstantControl)("")
-            Dim old = New Date(2007, 1, 7).ToShortDateString
-            Harness.Ui(Sub() k.Text = old)
-            Assert.Equal(old, Picker(k, "ToolStripMenuItemCalendar", Function(f) Press(f, "Cancel")))
-            Assert.Equal(New Date(2009, 3, 7).ToShortDateString,
-                         Picker(k, "ToolStripMenuItemCalendar", Function(f)
-                                                                    CType(f.Controls("ComboBoxYear"), ComboBox).SelectedItem = 2009
-                                                                    CType(f.Controls("ComboBoxMonth"), ComboBox).SelectedIndex = 2
-                                                                    Return Press(f, "Ok")
-                                                                End Function))
+            Harness.InCulture(culture, Sub()
+                                           Dim old = New Date(2007, 1, 7).ToShortDateString
+                                           Harness.Ui(Sub() k.Text = old)
+                                           Assert.Equal(old, Picker(k, "ToolStripMenuItemCalendar", Function(f) Press(f, "Cancel")))
+                                           Assert.Equal(New Date(2009, 3, 7).ToShortDateString,
+                                                        Picker(k, "ToolStripMenuItemCalendar", Function(f)
+                                                                                                   CType(f.Controls("ComboBoxYear"), ComboBox).SelectedItem = 2009
+                                                                                                   CType(f.Controls("ComboBoxMonth"), ComboBox).SelectedIndex = 2
+                                                                                                   Return Press(f, "Ok")
+                                                                                               End Function))
+                                       End Sub)
         End Sub
 
         <Fact>

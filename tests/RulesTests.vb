@@ -43,18 +43,21 @@ Namespace DiagramEX.Tests
         <Theory>
         <InlineData("DatePicker", "07/01/2007", "07/01/2007")>
         <InlineData("DatePicker", "39448", "2008-01-01")>
+        <InlineData("DatePicker", "39448", "2008-01-01", "en-GB")>
         <InlineData("DatePicker", "abc", "today")>
         <InlineData("NumberPicker", "-12.5", "-12.5")>
         <InlineData("NumberPicker", "12a", "")>
         <InlineData("TextPicker", " a b ", " a b ")>
-        Public Sub PickerNormalisesItsValue(prop As String, value As String, expected As String)
-            ' A date stays, a number counts days from 30 Dec 1899, other text is today; a number stays,
-            ' anything else clears it; text is kept as is.
-            Dim p As New cPickerClass
-            CallByName(p, prop, CallType.Let, value)
-            If expected = "today" Then expected = Now.ToShortDateString
-            If expected.Length = 10 AndAlso expected(4) = "-"c Then expected = CDate(expected).ToShortDateString
-            Assert.Equal(expected, CStr(CallByName(p, prop, CallType.Get)))
+        Public Sub PickerNormalisesItsValue(prop As String, value As String, expected As String, Optional culture As String = "")
+            ' A date stays, a number counts days from 30 Dec 1899 (also where the day comes first), other
+            ' text is today; a number stays, anything else clears it; text is kept as is.
+            Harness.InCulture(culture, Sub()
+                                           Dim p As New cPickerClass
+                                           CallByName(p, prop, CallType.Let, value)
+                                           If expected = "today" Then expected = Now.ToShortDateString
+                                           If expected.Length = 10 AndAlso expected(4) = "-"c Then expected = CDate(expected).ToShortDateString
+                                           Assert.Equal(expected, CStr(CallByName(p, prop, CallType.Get)))
+                                       End Sub)
         End Sub
 
         ''' <summary>Calls GlobalVariables' function name (a Friend module) on the UI thread.</summary>

@@ -84,9 +84,12 @@ Public Class CellControl
                     GlobalVariables.myExcel.Range(GlobalVariables.ColorRange).Interior.ColorIndex = GlobalVariables.ColorIndex
                     GlobalVariables.ColorRange = ""
                 End If
-                GlobalVariables.ColorRange = Value
-                GlobalVariables.ColorIndex = GlobalVariables.myExcel.Range(Value).Interior.ColorIndex
-                GlobalVariables.myExcel.Range(Value).Interior.ColorIndex = 55
+                ' An empty reference has no range to colour.
+                If Value <> "" Then
+                    GlobalVariables.ColorRange = Value
+                    GlobalVariables.ColorIndex = GlobalVariables.myExcel.Range(Value).Interior.ColorIndex
+                    GlobalVariables.myExcel.Range(Value).Interior.ColorIndex = 55
+                End If
             End If
 
             If GlobalVariables.iscell(Me.ToolStripTextBoxReference.Text) Then
@@ -129,10 +132,10 @@ Public Class CellControl
         mycontrol.Width = mycontrol.Width * (value / 100)
         mycontrol.Left = mycontrol.Left * (value / 100)
         mycontrol.Top = mycontrol.Top * (value / 100)
-        Dim mytoolstrip As New ToolStrip
+        Dim mytoolstrip As ToolStrip
         ' GetType Is matches the exact type only, so only a plain ToolStrip gets its items and
         ' fonts scaled.
-        If mytoolstrip.GetType Is mycontrol.GetType Then
+        If GetType(ToolStrip) Is mycontrol.GetType Then
             mytoolstrip = mycontrol
             For j As Integer = 0 To mytoolstrip.Items.Count - 1
                 mytoolstrip.Items.Item(j).Height = mytoolstrip.Items.Item(j).Height * (value / 100)
@@ -141,8 +144,8 @@ Public Class CellControl
                 mytoolstrip.Items.Item(j).Font = myFont
             Next
         End If
-        Dim myicontoolstrip As New IconTools
-        If mycontrol.GetType Is myicontoolstrip.GetType Then
+        Dim myicontoolstrip As IconTools
+        If mycontrol.GetType Is GetType(IconTools) Then
             myicontoolstrip = mycontrol
             ' The nested strip scales its own contents with the same percentage.
             myicontoolstrip.sizing = value
@@ -172,6 +175,7 @@ Public Class CellControl
         ' The dialog's label carries the result back, and the text box is updated after the dialog
         ' closes.
         Me.ToolStripTextBoxReference.Text = dmyform.LabelReference.Text
+        dmyform.Dispose()
     End Sub
 
     Private Sub CellControl_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize

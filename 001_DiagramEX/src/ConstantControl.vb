@@ -197,15 +197,15 @@ Public Class ConstantControl
         mycontrol.Font = myfont
 
         'If the type if iconTools then call the sizing method
-        Dim myIconTools As New IconTools
+        Dim myIconTools As IconTools
         ' An exact type match, so a class derived from IconTools is not matched.
-        If mycontrol.GetType Is myIconTools.GetType Then
+        If mycontrol.GetType Is GetType(IconTools) Then
             myIconTools = CType(mycontrol, IconTools)
             myIconTools.sizing = value
         End If
 
-        Dim myToolStrip As New ToolStrip
-        If myToolStrip.GetType Is mycontrol.GetType Then
+        Dim myToolStrip As ToolStrip
+        If GetType(ToolStrip) Is mycontrol.GetType Then
             'properties of a tool strip object
             myToolStrip = CType(mycontrol, ToolStrip)
             Dim myIcons As ToolStripDropDownButton

@@ -586,6 +586,7 @@ CheckRegistration:
     Private Sub ToolStripMenuItemAboutDiagramEX_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemAboutDiagramEX.Click
         Dim myabout As New AboutBox
         myabout.ShowDialog(Me)
+        myabout.Dispose()
         SetupConfiguration()
         RegistrationValidated = False
 
@@ -681,26 +682,23 @@ CheckRegistration:
                 mycontrol.Width = mycontrol.Width * (change / 100)
 
                 mycontrol.Left = mycontrol.Left * (change / 100)
-                myiconholder = New IconHolder
+                mycontrol.Top = mycontrol.Top * (change / 100)
                 ' The icon types are compared by exact type, so each one is told its scaling
                 ' factor.
-                If mycontrol.GetType Is myiconholder.GetType Then
+                If mycontrol.GetType Is GetType(IconHolder) Then
                     myiconholder = mycontrol
                     myiconholder.sizing = change
                 End If
 
-                mycell = New CellControl
-                If mycontrol.GetType Is mycell.GetType Then
+                If mycontrol.GetType Is GetType(CellControl) Then
                     mycell = mycontrol
                     mycell.sizing = change
                 End If
-                myfunction = New FunctionControl
-                If mycontrol.GetType Is myfunction.GetType Then
+                If mycontrol.GetType Is GetType(FunctionControl) Then
                     myfunction = mycontrol
                     myfunction.sizing = change
                 End If
-                myconstant = New ConstantControl
-                If mycontrol.GetType Is myconstant.GetType Then
+                If mycontrol.GetType Is GetType(ConstantControl) Then
                     myconstant = mycontrol
                     myconstant.sizing = change
                 End If

@@ -20,7 +20,7 @@ Module FormulaTracking
     ''' Call FormulaReset first: it creates the XML document and node, and leaves exactly one list
     ''' item for level 0 to reuse.
     ''' </summary>
-    Public Sub FormulaAdd(ByVal myFormula As String)
+    Public Sub FormulaAdd(ByVal myFormula As String, Optional ByVal myStart As Integer = 1)
         Dim myTextLoc As Integer = 0
         ' Raised before use, so the first add after a reset (level -1) lands on 0.
         myLevel = myLevel + 1
@@ -40,10 +40,13 @@ Module FormulaTracking
             XMLNode.Attributes.Append(XMLAttribute)
         Else
             Dim x As New ListViewItem
-            ' InStr gives a 1-based position of the inner formula in the parent line. The indent
-            ' of that many spaces minus one aligns it under its place in the parent.
-            myTextLoc = InStr(myDEXUserControl.ListViewFormulas.Items(myLevel - 1).Text, myFormula)
+            ' InStr gives a 1-based position of the inner formula in the parent line, searched from
+            ' myStart, where the caller knows it to begin. The indent of that many spaces minus one
+            ' aligns it under its place in the parent.
+            myTextLoc = InStr(myStart, myDEXUserControl.ListViewFormulas.Items(myLevel - 1).Text, myFormula)
             x.Text = Space(myTextLoc - 1) & myFormula
+            ' FormulaOk replaces this formula's length in the parent, whatever the line holds then.
+            x.Name = myFormula
             myDEXUserControl.ListViewFormulas.Items.Add(x)
         End If
         ' FormulaOk reads this 1-based start back from Tag to splice the accepted text in.
@@ -73,9 +76,9 @@ Module FormulaTracking
         If myLevel > 0 Then
             Dim myLine As String = myDEXUserControl.ListViewFormulas.Items(myLevel - 1).Text()
             Dim myLocStart As Integer = Int(myDEXUserControl.ListViewFormulas.Items(myLevel).Tag)
-            ' The span replaced is the inner line's text without its indent. That line still holds
-            ' the formula as added.
-            Dim myLocLen As Integer = Int(RTrim(Len(LTrim(myDEXUserControl.ListViewFormulas.Items(myLevel).Text))))
+            ' The span replaced is the inner formula as added, kept in the item's Name: its line
+            ' loses leading spaces to LTrim, and a deeper level accepted into it changes it.
+            Dim myLocLen As Integer = Len(myDEXUserControl.ListViewFormulas.Items(myLevel).Name)
             ' With parent "=SUM(A1,MAX(B1,C1))", start 9 and length 10, accepting "MAX(B1,D1)"
             ' gives "=SUM(A1," & new & ")".
             myLine = Mid(myLine, 1, myLocStart - 1) & myFormula & Mid(myLine, myLocStart + myLocLen, Len(myLine) - (myLocStart + myLocLen) + 1)

@@ -5,13 +5,22 @@ Public Class FunctionControl
     Public Event MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
     Public Event MouseHover(ByVal sender As Object, ByVal e As System.EventArgs)
     Private Sub Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' The argument's place in this function's text is the length of the labels and buttons
+        ' that Text built before it, which together spell the text. It is counted before
+        ' validation redraws the diagram and disposes them.
+        Dim myOffset As Integer = 0
+        For Each mypart As Control In Me.PanelFunctions.Controls
+            If mypart Is sender Then Exit For
+            If mypart IsNot LabelTemplate Then myOffset = myOffset + Len(mypart.Text)
+        Next
         ' Nothing is recorded or changed unless validation passes. The False argument is passed
         ' through unchanged.
         If formulavalidate(False) = False Then Exit Sub
         If myDEXUserControl.ListViewFormulas.Items.Count > 0 Then myDEXUserControl.ListViewFormulas.Items(0).Tag = 0
         ' The sender is always one of the argument buttons built in Text, so its text is the bare
-        ' argument without the separator.
-        FormulaTracking.FormulaAdd(sender.text)
+        ' argument without the separator. It is looked for from its place in this function, so a
+        ' same text earlier in the parent line is passed over.
+        FormulaTracking.FormulaAdd(sender.text, InStr(myDEXUserControl.ListViewFormulas.Items(FormulaTracking.FormulaLevel).Text, Formula) + myOffset)
         ' The argument is recorded first, then becomes the diagram's formula with a leading "=".
         UpdateDiagramFormula("=" & sender.text)
     End Sub
@@ -37,6 +46,10 @@ Public Class FunctionControl
         End Get
         Set(ByVal value As String)
             Formula = value
+            ' The labels and buttons of an earlier Text go first.
+            For Each mypart As Control In New ArrayList(Me.PanelFunctions.Controls)
+                If mypart IsNot LabelTemplate Then mypart.Dispose()
+            Next
             Dim txt As String = ""
             Dim a As Integer = 1
             Dim myLabel As New Label
@@ -162,10 +175,10 @@ Public Class FunctionControl
         mycontrol.Width = mycontrol.Width * (value / 100)
         mycontrol.Left = mycontrol.Left * (value / 100)
         mycontrol.Top = mycontrol.Top * (value / 100)
-        Dim myIcontool As New IconTools
+        Dim myIcontool As IconTools
         ' An exact type match hands scaling to IconTools' own sizing instead of recursing into its
         ' children.
-        If mycontrol.GetType Is myIcontool.GetType Then
+        If mycontrol.GetType Is GetType(IconTools) Then
             myIcontool = mycontrol
             myIcontool.sizing = value
         Else

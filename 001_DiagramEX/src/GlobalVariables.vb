@@ -160,8 +160,15 @@ out:
             End If
         Next
         ' Walks the chain from the item after Start, following each Next until End's empty Next;
-        ' every Sequence value has to be unique and each Next has to name an existing item.
+        ' every Sequence value has to be unique. A walk of more steps than there are items is in a
+        ' loop, or a Next names no item, and End is never reached.
+        Dim mysteps As Integer = 0
         While mysequence <> ""
+            mysteps = mysteps + 1
+            If mysteps > myxmlformula.FirstChild.ChildNodes.Count Then
+                MsgBox("All items must be connected.  Connect the [End Item] into flow of the formula and try again", , "Can not validate")
+                Exit Function
+            End If
             For Each myxnode In myxmlformula.FirstChild.ChildNodes
                 If myxnode.Attributes("Sequence").Value.ToString = mysequence Then
                     Select Case myxnode.Attributes("Type").Value.ToLower
@@ -259,7 +266,7 @@ out:
         ' cell can be put back when this is only a check or a nested level.
         myvalidcell.Formula = mystandardformula
         If formulavalidate = False Then
-            myactivecell.Formula = oldValue
+            myvalidcell.Formula = oldValue
             Exit Function
         End If
         ' At a nested level the cell keeps its old formula and the caller gets the sequence text
@@ -272,7 +279,7 @@ out:
             FormulaOk(mystandardformula)
             UpdateDiagramFormula(myDEXUserControl.ListViewFormulas.Items(FormulaLevel).Text)
         Else
-            myactivecell.Formula = oldValue
+            myvalidcell.Formula = oldValue
         End If
         Exit Function
 out:
@@ -414,7 +421,8 @@ notcell:
     End Sub
 
     Public Sub redrawDiagramLines(ByVal gAllLines As Graphics)
-        ' Any drawing error ends the redraw silently at out.
+        ' Any drawing error ends the redraw silently at out. The callers make gAllLines for this
+        ' redraw alone, so out disposes it, and each pen is disposed once drawn with.
         On Error GoTo out
 
         ' With no active cell, the selection is moved to B2 and then to A1 before drawing.
@@ -429,7 +437,7 @@ notcell:
         Dim nextseq As String = ""
         Dim myi As Integer
 
-        If Not myxmlformula.HasChildNodes Then Exit Sub
+        If Not myxmlformula.HasChildNodes Then GoTo out
 
         For Each sequtil In myxmlformula.FirstChild.ChildNodes
             myfirstnode = Nothing
@@ -497,6 +505,7 @@ notcell:
                         mylineendx = Int(myfirstnode.Width / 2)
                     End If
                     gAllLines.DrawLine(myRedPen, myfirstnode.Left + mylinestartx, myfirstnode.Top + mylinestarty, mysecondnode.Left + mylineendx, mysecondnode.Top + mylineendy)
+                    myRedPen.Dispose()
                     mysecondnode = myfirstnode
                 End If
             End If
@@ -514,6 +523,7 @@ notcell:
             myBluePen.EndCap = System.Drawing.Drawing2D.LineCap.ArrowAnchor
             gAllLines.DrawLine(myBluePen, mynewconnectcontrol.Left + mylinestartx, mynewconnectcontrol.Top + mylinestarty, _
                     newconnectionx, newconnectiony)
+            myBluePen.Dispose()
         End If
         If HideBubbleHelp = False AndAlso Not newconnecton Then
             If hoverobject IsNot Nothing Then
@@ -525,6 +535,7 @@ notcell:
                 Dim yloc As Integer = CInt(hoverobject.top) + 20
                 Dim myLine As Pen = New Pen(Color.DarkBlue, 6)
                 gAllLines.DrawLine(myLine, CInt(hoverobject.Left + (hoverobject.width / 2)), CInt(hoverobject.top + (hoverobject.height / 2)), xloc + CInt(ctrlWidth / 2), yloc + CInt(ctrlheight / 2))
+                myLine.Dispose()
                 gAllLines.FillEllipse(Brushes.DarkBlue, xloc, yloc, ctrlWidth, ctrlheight)
 
                 Dim drawstring As String = "Select Cell(s) Reference"
@@ -536,6 +547,7 @@ notcell:
             End If
         End If
 out:
+        gAllLines.Dispose()
     End Sub
 
     Public Function GetIconDescriptionString(ByVal IconName As String) As String

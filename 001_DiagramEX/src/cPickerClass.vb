@@ -26,7 +26,7 @@ Public Class cPickerClass
             If IsDate(value) Then
                 m_DatePicker = value
             ElseIf IsNumeric(value) Then
-                myBaseDate = DateValue("12/30/1899")
+                myBaseDate = DateSerial(1899, 12, 30)
                 ' A number counts days from the base date. For example, 1.5 adds a day and twelve
                 ' hours, and ToShortDateString then drops the time.
                 m_DatePicker = myBaseDate.AddDays(CDbl(value)).ToShortDateString

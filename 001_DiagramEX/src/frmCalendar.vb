@@ -4,7 +4,7 @@ Public Class frmCalendar
         Dim year1, year2, temp As Integer
         ' set to the picker's date
         If DateValue(myPickerClass.DatePicker) > MonthCalendar1.MaxDate Then
-            MonthCalendar1.MaxDate = "12/13/" + DateValue(myPickerClass.DatePicker).Year.ToString
+            MonthCalendar1.MaxDate = DateSerial(DateValue(myPickerClass.DatePicker).Year, 12, 31)
         End If
         ' This must run before the year range and list selections, which all read SelectionStart.
         MonthCalendar1.SetDate(CDate(myPickerClass.DatePicker))
@@ -68,20 +68,20 @@ Public Class frmCalendar
         ' Clamp the day to the length of the month in the chosen year, so 29 February 2008 becomes
         ' 28 February 2009.
         Dim day As Integer = Math.Min(MonthCalendar1.SelectionStart.Day, Date.DaysInMonth(CInt(ComboBoxYear.SelectedItem), MonthCalendar1.SelectionStart.Month))
-        MonthCalendar1.SetDate( _
-          MonthCalendar1.SelectionStart.Month.ToString + "/" + _
-          day.ToString + "/" + _
-          ComboBoxYear.SelectedItem.ToString)
+        MonthCalendar1.SetDate(DateSerial( _
+          CInt(ComboBoxYear.SelectedItem), _
+          MonthCalendar1.SelectionStart.Month, _
+          day))
     End Sub
 
     Private Sub ComboBoxMonth_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBoxMonth.SelectedIndexChanged
         ' Item index is zero-based, so add one for the month; 31 March moved to April becomes 30
         ' April.
         Dim day As Integer = Math.Min(MonthCalendar1.SelectionStart.Day, Date.DaysInMonth(MonthCalendar1.SelectionStart.Year, ComboBoxMonth.SelectedIndex + 1))
-        MonthCalendar1.SetDate( _
-          (ComboBoxMonth.SelectedIndex + 1).ToString + "/" + _
-          day.ToString + "/" + _
-          MonthCalendar1.SelectionStart.Year.ToString)
+        MonthCalendar1.SetDate(DateSerial( _
+          MonthCalendar1.SelectionStart.Year, _
+          ComboBoxMonth.SelectedIndex + 1, _
+          day))
     End Sub
 
 End Class

@@ -140,9 +140,9 @@ Public Class frmKeyboard
             txtTyped = b.Text
             Select Case txtTyped
                 Case "BACK", "back"
-                    ' At caret 0 there is nothing to the left to delete. This check runs before
-                    ' the selection check, so a selection starting at 0 also beeps.
-                    If TextBoxNumber.Text.Length = 0 Or TextBoxNumber.SelectionStart = 0 Then
+                    ' At caret 0 with nothing selected there is nothing to delete; a selection
+                    ' starting at 0 is deleted below.
+                    If TextBoxNumber.Text.Length = 0 Or (TextBoxNumber.SelectionStart = 0 And TextBoxNumber.SelectionLength = 0) Then
                         Beep()
                         Return
                     End If

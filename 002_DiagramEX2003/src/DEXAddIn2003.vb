@@ -249,10 +249,11 @@ Partial Public NotInheritable Class DEXAddIn2003
     Private Sub Application_WorkbookNewSheet(ByVal Wb As Excel.Workbook, ByVal Sh As Object)
 
         ' Each workbook and window handler refreshes the Excel reference, re-anchors the pane on
-        ' the active cell and replays the selection handler. It needs myTaskPanel to exist and a
-        ' worksheet with an active cell.
+        ' the active cell and replays the selection handler. It needs myTaskPanel to exist, and
+        ' it stops where there is no active cell, as on a chart sheet.
         myExcel = Wb.Application
 
+        If myExcel.ActiveCell Is Nothing Then Exit Sub
         myExcel.ActiveCell.Activate()
 
         myTaskPanel.passExcel = myExcel
@@ -269,6 +270,7 @@ Partial Public NotInheritable Class DEXAddIn2003
         myExcel = Wb.Application
 
 
+        If myExcel.ActiveCell Is Nothing Then Exit Sub
         myExcel.ActiveCell.Activate()
 
         myTaskPanel.passExcel = myExcel
@@ -283,6 +285,7 @@ Partial Public NotInheritable Class DEXAddIn2003
         myExcel = Wb.Application
 
 
+        If myExcel.ActiveCell Is Nothing Then Exit Sub
         myExcel.ActiveCell.Activate()
 
         myTaskPanel.passExcel = myExcel
@@ -300,6 +303,7 @@ Partial Public NotInheritable Class DEXAddIn2003
 
         myExcel = Wb.Application
 
+        If myExcel.ActiveCell Is Nothing Then Exit Sub
         myExcel.ActiveCell.Activate()
 
         myTaskPanel.passExcel = myExcel
@@ -314,6 +318,7 @@ Partial Public NotInheritable Class DEXAddIn2003
 
         myExcel = Wb.Application
 
+        If myExcel.ActiveCell Is Nothing Then Exit Sub
         myExcel.ActiveCell.Activate()
 
         myTaskPanel.passExcel = myExcel

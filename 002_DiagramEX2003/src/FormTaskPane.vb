@@ -17,6 +17,7 @@ Public Class FormTaskPane
 
                 Dim myFrmHideInfo As New DiagramEX.frmHideInfo
                 myFrmHideInfo.ShowDialog()
+                myFrmHideInfo.Dispose()
 
             End If
 

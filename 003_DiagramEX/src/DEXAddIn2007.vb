@@ -183,6 +183,7 @@ Public NotInheritable Class DEXAddIn2007
             If myTaskPanel.HideDoNotShow <> "True" Then
                 Dim Hideform As New frmHideInfo
                 Hideform.ShowDialog()
+                Hideform.Dispose()
                 myTaskPanel.HideDoNotShow = DEXUserControl.setupRegistryKey("HideDoNotShow", "False")
             End If
         End If
@@ -238,6 +239,8 @@ Public NotInheritable Class DEXAddIn2007
 
         Dim newExcel As Microsoft.Office.Interop.Excel.Application
         newExcel = CType(Wb, Microsoft.Office.Interop.Excel._Workbook).Application
+        ' A chart sheet has no active cell, so the pane has no cell to follow.
+        If CType(newExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell Is Nothing Then Exit Sub
         CType(newExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell.Activate()
         myExcel = newExcel
 
@@ -250,6 +253,7 @@ Public NotInheritable Class DEXAddIn2007
 
         Dim newExcel As Microsoft.Office.Interop.Excel.Application
         newExcel = CType(Wb, Microsoft.Office.Interop.Excel._Workbook).Application
+        If CType(newExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell Is Nothing Then Exit Sub
         CType(newExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell.Activate()
         myExcel = newExcel
 
@@ -263,6 +267,7 @@ Public NotInheritable Class DEXAddIn2007
     Private Sub Application_WorkbookOpen(ByVal Wb As Microsoft.Office.Interop.Excel.Workbook) Handles Application.WorkbookOpen
         Dim newExcel As Microsoft.Office.Interop.Excel.Application
         newExcel = CType(Wb, Microsoft.Office.Interop.Excel._Workbook).Application
+        If CType(newExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell Is Nothing Then Exit Sub
         CType(newExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell.Activate()
         myExcel = newExcel
 
@@ -275,6 +280,7 @@ Public NotInheritable Class DEXAddIn2007
     Private Sub Application_WorkbookActivate(ByVal Wb As Microsoft.Office.Interop.Excel.Workbook) Handles Application.WorkbookActivate
         Dim newExcel As Microsoft.Office.Interop.Excel.Application
         newExcel = CType(Wb, Microsoft.Office.Interop.Excel._Workbook).Application
+        If CType(newExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell Is Nothing Then Exit Sub
         CType(newExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell.Activate()
         myExcel = newExcel
         myTaskPanel.passExcel = myExcel

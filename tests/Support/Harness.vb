@@ -168,6 +168,22 @@ Namespace DiagramEX.Tests
                End Sub)
         End Sub
 
+        ''' <summary>Runs action with the culture named (none: as it is) on this and the UI thread.</summary>
+        Public Sub InCulture(name As String, action As Action)
+            Dim was = Thread.CurrentThread.CurrentCulture
+            Dim culture = If(name = "", was, Globalization.CultureInfo.GetCultureInfo(name))
+            Dim apply As Action(Of Globalization.CultureInfo) = Sub(c)
+                                                                    Thread.CurrentThread.CurrentCulture = c
+                                                                    Ui(Sub() Thread.CurrentThread.CurrentCulture = c)
+                                                                End Sub
+            apply(culture)
+            Try
+                action()
+            Finally
+                apply(was)
+            End Try
+        End Sub
+
         ''' <summary>An item of a tool strip inside c, reached through the drop-downs named before it.</summary>
         Public Function Tool(c As Control, strip As String, ParamArray names() As String) As ToolStripItem
             Dim items As ToolStripItemCollection = CType(c.Controls.Find(strip, True)(0), ToolStrip).Items
