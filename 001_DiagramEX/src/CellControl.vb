@@ -144,11 +144,11 @@ Public Class CellControl
                 mytoolstrip.Items.Item(j).Font = myFont
             Next
         End If
-        Dim myicontoolstrip As IconTools
+        Dim myIconTools As IconTools
         If mycontrol.GetType Is GetType(IconTools) Then
-            myicontoolstrip = mycontrol
+            myIconTools = mycontrol
             ' The nested strip scales its own contents with the same percentage.
-            myicontoolstrip.sizing = value
+            myIconTools.sizing = value
         End If
     End Sub
 
@@ -168,14 +168,14 @@ Public Class CellControl
 #End Region
 
     Private Sub ToolStripButtonAdjRel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButtonAdjRel.Click
-        Dim dmyform As New frmRelAdj
-        dmyform.LabelReference.Text = Me.ToolStripTextBoxReference.Text
-        dmyform.Tag = Me.ToolStripTextBoxReference.Text
-        dmyform.ShowDialog(Me)
+        Dim myform As New frmRelAdj
+        myform.LabelReference.Text = Me.ToolStripTextBoxReference.Text
+        myform.Tag = Me.ToolStripTextBoxReference.Text
+        myform.ShowDialog(Me)
         ' The dialog's label carries the result back, and the text box is updated after the dialog
         ' closes.
-        Me.ToolStripTextBoxReference.Text = dmyform.LabelReference.Text
-        dmyform.Dispose()
+        Me.ToolStripTextBoxReference.Text = myform.LabelReference.Text
+        myform.Dispose()
     End Sub
 
     Private Sub CellControl_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize

@@ -36,7 +36,7 @@ Public Class ConstantControl
         'starts the move element process - enabled on mouse down
         '***************************************************************
 
-        If newconnecton = True Then
+        If newconnection = True Then
             RaiseEvent MouseDown(Me, e)
         End If
     End Sub

@@ -27,7 +27,7 @@ Public Class DEXUserControl
         Authorization = setupRegistryKey("Authorization", "")
         cursorpath = setupRegistryKey("CursorPath", appdir & "Resources\")
         Email = setupRegistryKey("Email", "")
-        Helplocation = setupRegistryKey("HelpLocation", appdir)
+        HelpLocation = setupRegistryKey("HelpLocation", appdir)
         HideDoNotShow = setupRegistryKey("HideDoNotShow", "False")
         InstallDate = setupRegistryKey("InstallDate", Now.ToShortDateString)
     End Sub
@@ -87,19 +87,19 @@ Public Class DEXUserControl
             myDEXUserControl.PanelFormula.Capture = True
             myDEXUserControl.PanelFormula.DoDragDrop(sender.tag, DragDropEffects.Move)
         End If
-        If newconnecton = False Then
+        If newconnection = False Then
             resetall(sender)
             sender.BorderStyle = BorderStyle.Fixed3D
             myactivecontrol = sender
         End If
         If e.Button = MouseButtons.Left Then
-            If newconnecton = True Then
+            If newconnection = True Then
                 ' Writing "Next" before resetall keeps the link from the pending control even
                 ' though resetall changes the selection.
                 UpdateAttributeValue(mynewconnectcontrol.Tag.ToString, "Next", sender.tag)
                 hideIconToolsMenu()
                 resetall(sender)
-                newconnecton = False
+                newconnection = False
                 sender.BorderStyle = BorderStyle.Fixed3D
                 myactivecontrol = sender
                 redrawDiagramLines(myDEXUserControl.PanelFormula.CreateGraphics())
@@ -222,7 +222,7 @@ Public Class DEXUserControl
         End If
         ' While a connection is pending, the rubber-band line follows the pointer. Every move
         ' redraws the diagram.
-        If newconnecton Then
+        If newconnection Then
             newconnectionx = e.X
             newconnectiony = e.Y
             redrawDiagramLines(PanelFormula.CreateGraphics())
@@ -766,7 +766,7 @@ eventerror:
     Private Sub Toolkit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonAdd.Click, ToolStripButtonSubtract.Click, ToolStripButtonMultiply.Click, ToolStripButtonDivide.Click, ToolStripButtonCell.Click, ToolStripButtonConstant.Click, ToolStripButtonFunction.Click, ToolStripButtonLeftParenthesis.Click, ToolStripButtonRightParenthesis.Click, ToolStripButtonAmpersand.Click, ToolStripButtonPowerOf.Click
         ' The cursor file is the button's Text plus ".cur" under CursorPath. Each toolkit button's
         ' Text must name an existing cursor file.
-        Dim seticon As String = CursorPath & sender.text & ".cur"
+        Dim seticon As String = cursorpath & sender.text & ".cur"
         currentcursor = sender.text
         ToolStripToolkit.Cursor = New Cursor(seticon)
         PanelFormula.Cursor = ToolStripToolkit.Cursor

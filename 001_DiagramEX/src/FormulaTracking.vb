@@ -3,8 +3,8 @@ Option Explicit On
 Imports System.Windows.Forms
 Module FormulaTracking
 
-    Private XMLForumulaDocument As XML.XmlDocument
-    Private XMLRootNode, XMLNode, XMLAttribute As XML.XmlNode
+    Private XMLFormulaDocument As Xml.XmlDocument
+    Private XMLRootNode, XMLNode, XMLAttribute As Xml.XmlNode
     Private myLevel As Integer
     
     Public Property FormulaLevel() As Integer
@@ -24,18 +24,18 @@ Module FormulaTracking
         Dim myTextLoc As Integer = 0
         ' Raised before use, so the first add after a reset (level -1) lands on 0.
         myLevel = myLevel + 1
-        XMLAttribute = XMLForumulaDocument.CreateAttribute("myLevel")
+        XMLAttribute = XMLFormulaDocument.CreateAttribute("myLevel")
         XMLAttribute.Value = myLevel
         XMLNode.Attributes.Append(XMLAttribute)
-        XMLAttribute = XMLForumulaDocument.CreateAttribute("Original")
+        XMLAttribute = XMLFormulaDocument.CreateAttribute("Original")
         XMLAttribute.Value = myFormula
         XMLNode.Attributes.Append(XMLAttribute)
-        XMLAttribute = XMLForumulaDocument.CreateAttribute("New")
+        XMLAttribute = XMLFormulaDocument.CreateAttribute("New")
         XMLAttribute.Value = ""
         XMLNode.Attributes.Append(XMLAttribute)
         If myLevel = 0 Then
             myDEXUserControl.ListViewFormulas.Items(myLevel).Text = myFormula
-            XMLAttribute = XMLForumulaDocument.CreateAttribute("Start")
+            XMLAttribute = XMLFormulaDocument.CreateAttribute("Start")
             XMLAttribute.Value = 0
             XMLNode.Attributes.Append(XMLAttribute)
         Else
@@ -52,7 +52,7 @@ Module FormulaTracking
         ' FormulaOk reads this 1-based start back from Tag to splice the accepted text in.
         myDEXUserControl.ListViewFormulas.Items(myLevel).Tag = myTextLoc
         
-        XMLAttribute = XMLForumulaDocument.CreateAttribute("Start")
+        XMLAttribute = XMLFormulaDocument.CreateAttribute("Start")
         XMLAttribute.Value = myTextLoc
         XMLNode.Attributes.Append(XMLAttribute)
         
@@ -98,10 +98,10 @@ Module FormulaTracking
 
         myLevel = -1
 
-        XMLForumulaDocument = New XML.XmlDocument
-        XMLRootNode = XMLForumulaDocument.CreateElement("FormulaTracking")
-        XMLForumulaDocument.AppendChild(XMLRootNode)
-        XMLNode = XMLForumulaDocument.CreateElement("Formula")
+        XMLFormulaDocument = New Xml.XmlDocument
+        XMLRootNode = XMLFormulaDocument.CreateElement("FormulaTracking")
+        XMLFormulaDocument.AppendChild(XMLRootNode)
+        XMLNode = XMLFormulaDocument.CreateElement("Formula")
         XMLRootNode.AppendChild(XMLNode)
 
         'Clear Listview elements

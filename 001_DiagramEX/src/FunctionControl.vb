@@ -51,9 +51,9 @@ Public Class FunctionControl
                 If mypart IsNot LabelTemplate Then mypart.Dispose()
             Next
             Dim txt As String = ""
-            Dim a As Integer = 1
+            Dim stage As Integer = 1
             Dim myLabel As New Label
-            Dim ctr As Integer = 0
+            Dim parenthdepth As Integer = 0
             Dim labelwidth As Single
             Dim nextleft As Integer
             ' Builds the display from left to right. For "SUM(A1,MAX(B1,B2))" this gives the label
@@ -62,13 +62,13 @@ Public Class FunctionControl
                 txt = txt & Mid(Formula, i, 1)
                 ' The depth counter lets a comma inside a nested call stay part of its argument.
                 ' Only commas at depth 1 split arguments.
-                If Mid(Formula, i, 1) = "(" Then ctr = ctr + 1
-                If Mid(Formula, i, 1) = ")" Then ctr = ctr - 1
+                If Mid(Formula, i, 1) = "(" Then parenthdepth = parenthdepth + 1
+                If Mid(Formula, i, 1) = ")" Then parenthdepth = parenthdepth - 1
 
 
                 ' Everything up to and including the first "(" is the function name. With no "(",
                 ' nothing is added and the width ends as 0.
-                If a = 1 Then
+                If stage = 1 Then
                     If Mid(Formula, i, 1) = "(" Then
                         myLabel.AutoSize = True
                         myLabel.Font = LabelTemplate.Font
@@ -82,7 +82,7 @@ Public Class FunctionControl
                         Me.PanelFunctions.Controls.Add(myLabel)
                         nextleft = myLabel.Left + myLabel.Width
                         txt = ""
-                        a = 2
+                        stage = 2
                     End If
                 Else
                     If i = Len(Formula) Then
@@ -117,7 +117,7 @@ Public Class FunctionControl
                         Me.PanelFunctions.Controls.Add(myLabel2)
                         nextleft = nextleft + myLabel2.Width
                     Else
-                        If Mid(Formula, i, 1) = "," And ctr = 1 Then
+                        If Mid(Formula, i, 1) = "," And parenthdepth = 1 Then
                             Dim mybutton As New Button
                             mybutton.AutoSizeMode = Windows.Forms.AutoSizeMode.GrowAndShrink
                             mybutton.AutoSize = True

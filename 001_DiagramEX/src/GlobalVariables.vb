@@ -26,7 +26,7 @@ Module GlobalVariables
     Public myWorkSheet As Excel.Worksheet = New Excel.Worksheet
     Public myactivecell As Excel.Range
     Public CellRangeMode As String = ""
-    Public newconnecton As Boolean = False
+    Public newconnection As Boolean = False
     Public mynewconnectcontrol As Control
     Public newconnectionx As Single
     Public newconnectiony As Single
@@ -114,8 +114,8 @@ out:
         ' Rows are filled in only when both ends share the first character, e.g. "B2" to "B4"
         ' marks B2, B3 and B4, with both ends marked twice; otherwise only the two ends.
         If Mid(extendstart, 1, 1) = Mid(extendend, 1, 1) Then
-            mystartrow = val(Mid(extendstart, 2, Len(extendstart) - 1))
-            myendrow = val(Mid(extendend, 2, Len(extendend) - 1))
+            mystartrow = Val(Mid(extendstart, 2, Len(extendstart) - 1))
+            myendrow = Val(Mid(extendend, 2, Len(extendend) - 1))
             For mycurrentrow = mystartrow To myendrow
                 highlightcell(Mid(extendstart, 1, 1) & mycurrentrow.ToString)
             Next
@@ -433,24 +433,24 @@ notcell:
         gAllLines.Clear(myDEXUserControl.PanelFormula.BackColor)
 
         Dim loopNode, myfirstnode, mysecondnode As Control
-        Dim sequtil As XmlNode
+        Dim myxnode As XmlNode
         Dim nextseq As String = ""
         Dim myi As Integer
 
         If Not myxmlformula.HasChildNodes Then GoTo out
 
-        For Each sequtil In myxmlformula.FirstChild.ChildNodes
+        For Each myxnode In myxmlformula.FirstChild.ChildNodes
             myfirstnode = Nothing
             mysecondnode = Nothing
 
-            If Not sequtil.Attributes("Next").Value = "" Then
-                nextseq = sequtil.Attributes("Next").Value.ToString
+            If Not myxnode.Attributes("Next").Value = "" Then
+                nextseq = myxnode.Attributes("Next").Value.ToString
 
                 For myi = 0 To myDEXUserControl.PanelFormula.Controls.Count - 1
                     If myDEXUserControl.ToolStripFormula.GetType IsNot myDEXUserControl.PanelFormula.Controls(myi).GetType Then
                         ' Control Tag holds the item's Sequence, which links XML nodes to
                         ' controls; ToolStripFormula is skipped by type.
-                        If myDEXUserControl.PanelFormula.Controls(myi).Tag = sequtil.Attributes("Sequence").Value.ToString Then
+                        If myDEXUserControl.PanelFormula.Controls(myi).Tag = myxnode.Attributes("Sequence").Value.ToString Then
                             myfirstnode = myDEXUserControl.PanelFormula.Controls(myi)
                             Exit For
                         End If
@@ -510,7 +510,7 @@ notcell:
                 End If
             End If
         Next
-        If newconnecton Then
+        If newconnection Then
             Dim mylinestartx, mylinestarty As Single
             ' The pending link is drawn from 15 px right of the source centre to the pointer
             ' position kept in newconnectionx/newconnectiony.
@@ -525,7 +525,7 @@ notcell:
                     newconnectionx, newconnectiony)
             myBluePen.Dispose()
         End If
-        If HideBubbleHelp = False AndAlso Not newconnecton Then
+        If HideBubbleHelp = False AndAlso Not newconnection Then
             If hoverobject IsNot Nothing Then
                 Dim ctrlheight As Integer = 60
                 Dim ctrlWidth As Integer = 90
@@ -751,7 +751,7 @@ out:
 
         myDEXUserControl.resizeFormulaWindow()
         redrawDiagramLines(myDEXUserControl.PanelFormula.CreateGraphics)
-        SelectContantControl()
+        SelectConstantControl()
     End Sub
 
     ''' <summary>
@@ -822,7 +822,7 @@ out:
     ''' <summary>
     ''' Focuses the control whose Tag is 2, the item with Sequence 2.
     ''' </summary>
-    Public Sub SelectContantControl()
+    Public Sub SelectConstantControl()
         For Each myControl As Control In myDEXUserControl.PanelFormula.Controls
             If Not myControl.Tag = Nothing Then
                 If myControl.Tag = 2 Then

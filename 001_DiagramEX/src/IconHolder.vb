@@ -39,11 +39,11 @@ Partial Public Class IconHolder
         mycontrol.Width = mycontrol.Width * (value / 100)
         mycontrol.Left = mycontrol.Left * (value / 100)
         mycontrol.Top = mycontrol.Top * (value / 100)
-        Dim typecheck As IconTools
+        Dim myIconTools As IconTools
         ' Only an exact IconTools gets the percentage, so the strip's own items scale too.
         If mycontrol.GetType Is GetType(IconTools) Then
-            typecheck = CType(mycontrol, IconTools)
-            typecheck.sizing = value
+            myIconTools = CType(mycontrol, IconTools)
+            myIconTools.sizing = value
         End If
 
     End Sub

@@ -32,7 +32,7 @@ Public Class IconTools
     Private Sub ToolStripMenuItemConnections_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemConnections.Click
         myactivecontrol = ParentControl
         mynewconnectcontrol = myactivecontrol
-        newconnecton = True
+        newconnection = True
     End Sub
 
     Private Sub ToolStripMenuItemDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemDelete.Click
@@ -96,7 +96,7 @@ Public Class IconTools
     Private Sub ToolStripSplitButtonIconLabel_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ToolStripSplitButtonIconLabel.MouseDown
         ' Clicks reach the diagram only while a connection started from the Connect menu is
         ' pending.
-        If newconnecton = True Then
+        If newconnection = True Then
             RaiseEvent MouseDown(Me, e)
         End If
     End Sub

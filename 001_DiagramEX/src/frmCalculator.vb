@@ -15,15 +15,15 @@ Public Class frmCalculator
         LabelNumber.Text = myPickerClass.NumberPicker
         ' Five keys a row under the number, each the size of the hidden template.
         For i = 0 To keys.Length - 1
-            Dim mnewbutton As New Windows.Forms.Button
-            mnewbutton.Font = buttonTemplate.Font
-            mnewbutton.FlatStyle = buttonTemplate.FlatStyle
-            mnewbutton.Size = buttonTemplate.Size
-            mnewbutton.Text = keys(i)
-            mnewbutton.Left = mnewbutton.Width * (i Mod 5)
-            mnewbutton.Top = LabelNumber.Height + mnewbutton.Height * (i \ 5)
-            AddHandler mnewbutton.Click, AddressOf buttonTemplate_Click
-            Me.Controls.Add(mnewbutton)
+            Dim mynewbutton As New Windows.Forms.Button
+            mynewbutton.Font = buttonTemplate.Font
+            mynewbutton.FlatStyle = buttonTemplate.FlatStyle
+            mynewbutton.Size = buttonTemplate.Size
+            mynewbutton.Text = keys(i)
+            mynewbutton.Left = mynewbutton.Width * (i Mod 5)
+            mynewbutton.Top = LabelNumber.Height + mynewbutton.Height * (i \ 5)
+            AddHandler mynewbutton.Click, AddressOf buttonTemplate_Click
+            Me.Controls.Add(mynewbutton)
         Next
     End Sub
 

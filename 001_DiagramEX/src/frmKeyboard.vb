@@ -73,33 +73,33 @@ Public Class frmKeyboard
     ''' </summary>
     Private Function CreateButton(ByVal ButtonText As String, ByVal Buttonsize As String, ByVal buttonrow As Integer, ByVal Buttoncol As Double, ByVal AltText As String) As Double
 
-        Dim mnewbutton As New Windows.Forms.Button
-        mnewbutton.Font = buttonTemplate.Font
-        mnewbutton.FlatStyle = buttonTemplate.FlatStyle
-        mnewbutton.AutoSize = buttonTemplate.AutoSize
+        Dim mynewbutton As New Windows.Forms.Button
+        mynewbutton.Font = buttonTemplate.Font
+        mynewbutton.FlatStyle = buttonTemplate.FlatStyle
+        mynewbutton.AutoSize = buttonTemplate.AutoSize
 
         If Buttonsize = "small" Then
-            mnewbutton.Size = buttonTemplate.Size
+            mynewbutton.Size = buttonTemplate.Size
         ElseIf Buttonsize = "large" Then
-            mnewbutton.Height = buttonTemplate.Height
-            mnewbutton.Width = buttonTemplate.Width * 2
+            mynewbutton.Height = buttonTemplate.Height
+            mynewbutton.Width = buttonTemplate.Width * 2
         Else
-            mnewbutton.Height = buttonTemplate.Height
-            mnewbutton.Width = buttonTemplate.Width * 5
+            mynewbutton.Height = buttonTemplate.Height
+            mynewbutton.Width = buttonTemplate.Width * 5
         End If
 
 
-        AddHandler mnewbutton.Click, AddressOf buttonTemplate_Click
+        AddHandler mynewbutton.Click, AddressOf buttonTemplate_Click
         ' Tag holds the alternate label that shift swaps in, so every generated key needs a
         ' non-null Tag.
-        mnewbutton.Tag = AltText
-        mnewbutton.Text = ButtonText
+        mynewbutton.Tag = AltText
+        mynewbutton.Text = ButtonText
         ' Row 1 starts one key height down (22 px), leaving row 0 for the docked text box.
-        mnewbutton.Top = mnewbutton.Height * buttonrow
+        mynewbutton.Top = mynewbutton.Height * buttonrow
         ' Columns are 1-based: with a 22 px template, column 2.5 gives Left = CInt(22 * 1.5) = 33.
-        mnewbutton.Left = CInt(buttonTemplate.Width * (Buttoncol - 1))
-        Me.Controls.Add(mnewbutton)
-        mnewbutton.Visible = True
+        mynewbutton.Left = CInt(buttonTemplate.Width * (Buttoncol - 1))
+        Me.Controls.Add(mynewbutton)
+        mynewbutton.Visible = True
         If Buttonsize = "small" Then
             Return Buttoncol + 1
         Else

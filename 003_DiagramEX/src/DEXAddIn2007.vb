@@ -153,7 +153,7 @@ Public NotInheritable Class DEXAddIn2007
     End Function
 
     Private Sub DEXAddIn_Startup(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Startup
-        Dim settingLeft As Single
+        Dim settingHeight As Single
 
         Me.Application = CType(ExcelLocale1033Proxy.Wrap(GetType(Microsoft.Office.Interop.Excel.Application), Me.Application), Microsoft.Office.Interop.Excel.Application)
 
@@ -161,10 +161,10 @@ Public NotInheritable Class DEXAddIn2007
         ctp = Me.CustomTaskPanes.Add(myTaskPanel, "DiagramEX")
         myTaskPanel.myParentObject = ctp
 
-        settingLeft = CSng(DEXUserControl.setupRegistryKey("Height", "200"))
+        settingHeight = CSng(DEXUserControl.setupRegistryKey("Height", "200"))
         With ctp
             .DockPosition = Microsoft.Office.Core.MsoCTPDockPosition.msoCTPDockPositionBottom
-            .Height = CInt(settingLeft)
+            .Height = CInt(settingHeight)
             .Visible = True
         End With
 
