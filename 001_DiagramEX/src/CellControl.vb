@@ -14,7 +14,7 @@ Public Class CellControl
                 Dim myName As Excel.Name
                 ' Excel's Names collection is 1-based, so the loop index is shifted by one.
                 myName = GlobalVariables.myExcel.Names.Item(i + 1)
-                myNameMenuItem.Text = myName.Name.ToString
+                myNameMenuItem.Text = myName.Name
                 AddHandler myNameMenuItem.Click, AddressOf Me.Name_Click
                 Me.ToolStripDropDownButtonNames.DropDownItems.Add(myNameMenuItem)
             Next

@@ -118,7 +118,7 @@ Public Class ConstantControl
         myCalculator.ShowDialog(Me)
 
         'Take number value from PickerClass and return it to the text field
-        TextBoxValue.Text = CStr(myPickerClass.NumberPicker)
+        TextBoxValue.Text = myPickerClass.NumberPicker
 
     End Sub
 
@@ -133,7 +133,7 @@ Public Class ConstantControl
         myKeyboard.ShowDialog(Me)
 
         'Take text value from PickerClass and return it to the text field
-        TextBoxValue.Text = CStr(myPickerClass.TextPicker)
+        TextBoxValue.Text = myPickerClass.TextPicker
 
     End Sub
 

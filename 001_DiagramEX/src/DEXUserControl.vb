@@ -146,7 +146,7 @@ Public Class DEXUserControl
         Dim pointnew As New Point
 
         hideIconToolsMenu()
-        pointnew = (sender.PointToClient(New Point(e.X - offsetX, e.Y - offsetY)))
+        pointnew = sender.PointToClient(New Point(e.X - offsetX, e.Y - offsetY))
         If mydragicon Is Nothing Then
             myactivecontrol.Location = pointnew
             offsetX = 0
@@ -192,7 +192,7 @@ Public Class DEXUserControl
             If currentcursor <> "" Then
 
                 ' The new icon's top-left is placed 16 px up and left of the pointer.
-                pointnew = (sender.PointToClient(New Point((sender.MousePosition).X.ToString - 16, (sender.MousePosition).Y.ToString - 16)))
+                pointnew = sender.PointToClient(New Point(sender.MousePosition.X - 16, sender.MousePosition.Y - 16))
                 index = PanelFormula.Controls.Count
                 ' The icon type is the toolkit button text plus ".ico", so button texts must match
                 ' the type names used elsewhere, for example "Cell" becomes "cell.ico".
@@ -452,16 +452,13 @@ eventerror:
         End Try
     End Sub
     Public Shared Sub VisitWebSite()
-        Dim incomingstring As String = WebSite
-        OpenWithSystem(incomingstring)
+        OpenWithSystem(WebSite)
     End Sub
     Public Shared Sub Support()
-        Dim incomingstring As String = WebSite & "/Support.aspx"
-        OpenWithSystem(incomingstring)
+        OpenWithSystem(WebSite & "/Support.aspx")
     End Sub
     Public Shared Sub DiagramEXHelp()
-        Dim incomingstring As String = HelpLocation & "DiagramEX.chm"
-        OpenWithSystem(incomingstring)
+        OpenWithSystem(HelpLocation & "DiagramEX.chm")
     End Sub
     ''' <summary>
     ''' Names are matched case-insensitively. Any unknown name falls back to the main DiagramEX

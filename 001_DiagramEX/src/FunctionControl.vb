@@ -54,7 +54,6 @@ Public Class FunctionControl
             Dim stage As Integer = 1
             Dim myLabel As New Label
             Dim parenthdepth As Integer = 0
-            Dim labelwidth As Single
             Dim nextleft As Integer
             ' Builds the display from left to right. For "SUM(A1,MAX(B1,B2))" this gives the label
             ' "SUM(", a button "A1", a label ",", a button "MAX(B1,B2)" and a label ")".
@@ -151,12 +150,11 @@ Public Class FunctionControl
                     End If
                 End If
             Next
-            labelwidth = nextleft
             ' AutoSize, set on Load, is turned off so the fixed height and the measured width take
             ' effect.
             Me.AutoSize = False
             Me.Height = 53
-            Me.Width = labelwidth
+            Me.Width = nextleft
         End Set
     End Property
     Public Property sizing() As Int32
@@ -195,7 +193,7 @@ Public Class FunctionControl
             'For FontSizing
             Dim myfont As System.Drawing.Font
             ' Only the name and size are carried over, so the new font is regular style in points.
-            myfont = New System.Drawing.Font(childcontrol.Font.Name.ToString(), childcontrol.Font.Size * (value / 100))
+            myfont = New System.Drawing.Font(childcontrol.Font.Name, childcontrol.Font.Size * (value / 100))
             childcontrol.Font = myfont
             'End FontSizing
             NestedControls(childcontrol, value)

@@ -96,12 +96,9 @@ out:
 
     Private Sub highlightcell(ByVal myhighlightcell As String)
         Dim myrng As Excel.Range
-        Dim m As Integer
         On Error GoTo out
         ' An address Excel rejects jumps to out and is not recorded.
         myrng = myWorkSheet.Range(myhighlightcell)
-        For m = 7 To 10
-        Next
         ReDim Preserve highlightarray(0 To UBound(highlightarray) + 1)
         highlightarray(UBound(highlightarray)) = myhighlightcell
 out:
@@ -127,10 +124,8 @@ out:
         On Error GoTo out
         Dim myxnode As XmlNode
         Dim mysequence As String
-        Dim myactivecontrol As Control
-        Dim mystandardformula, mynewformula, myxmlsequence As String
+        Dim mystandardformula, myxmlsequence As String
         Dim myformuladiagram As Boolean
-        Dim myformulatext As String
         Dim myvalidcell As Excel.Range
         Dim oldValue As String
         ' Stepping to the next cell and back reduces a multi-cell selection to one cell, so
@@ -285,27 +280,20 @@ out:
 out:
         formulavalidate = False
         Resume Next
-        myvalidcell.Formula = oldValue
     End Function
 
     Public Sub hovercode()
         Dim myrng As Excel.Range
         Dim mystandardformula As String
         Dim myRangeAddress As String
-        Dim myformula As Excel.Range
-        Dim myrow, mycol As Integer
-        Dim advancedbynumber As Integer
 
         If myactivecell.Cells.Count > 1 Then
-            myformula = myactivecell.Cells.Next
-            myformula = myformula.Cells.Previous
-            myrng = myformula
+            myrng = myactivecell.Cells.Next
+            myrng = myrng.Cells.Previous
         Else
             myrng = myactivecell
         End If
 
-        If myrng.Formula.ToString = "System.Object[,]" Then
-        End If
         mystandardformula = myrng.Formula.ToString
         ' An empty cell is shown as "= " so it is parsed as a formula rather than as a blank
         ' constant.
@@ -313,8 +301,8 @@ out:
         myRangeAddress = Strings.Replace(myrng.Address.ToString, "$", "")
         ' The formula list is reset only when the cell address changes; the address is compared
         ' without "$".
-        If myDEXUserControl.ToolStripLabelCell.Text <> myrng.Address.ToString.Replace("$", "") Then
-            myDEXUserControl.ToolStripLabelCell.Text = myrng.Address.ToString.Replace("$", "")
+        If myDEXUserControl.ToolStripLabelCell.Text <> myRangeAddress Then
+            myDEXUserControl.ToolStripLabelCell.Text = myRangeAddress
             FormulaReset()
             FormulaAdd(mystandardformula)
         End If
@@ -384,8 +372,7 @@ notcell:
     End Sub
 
     Public Sub resetall(ByVal sender As Object)
-        Dim myitem As Control
-        Dim myitem2 As PictureBox = New PictureBox
+        Dim myitem2 As PictureBox
         ' A non-empty CellRangeMode means the reference box still has pick colouring to undo.
         If CellRangeMode <> "" Then 'there is residula coloring in the formula diagram
             myCellIcon.ToolStripTextBoxReference.ForeColor = Color.Black
@@ -396,7 +383,6 @@ notcell:
             HideBubbleHelp = True
             redrawDiagramLines(myDEXUserControl.PanelFormula.CreateGraphics)
         End If
-        Dim myitem3 As TextBox = New TextBox
         ' Puts back the fill colour saved before the referenced cells were coloured.
         If ColorRange <> "" Then 'clean up the coloring of referenced cells
             myExcel.Range(ColorRange).Interior.ColorIndex = ColorIndex
@@ -405,7 +391,7 @@ notcell:
         ' Picture boxes other than the sender lose a 3D border; other controls with one are always
         ' reset, and ToolStripFormula is skipped.
         For Each mycontrol As Object In myDEXUserControl.PanelFormula.Controls
-            If myitem2.GetType Is mycontrol.GetType Then
+            If mycontrol.GetType Is GetType(PictureBox) Then
                 myitem2 = mycontrol
                 If myitem2.BorderStyle = BorderStyle.Fixed3D Then
                     If sender IsNot myitem2 Then myitem2.BorderStyle = BorderStyle.None
@@ -414,7 +400,7 @@ notcell:
             End If
             If myDEXUserControl.ToolStripFormula.GetType Is mycontrol.GetType Then
             ElseIf mycontrol.BorderStyle = BorderStyle.Fixed3D Then
-                If sender IsNot myitem3 Then mycontrol.BorderStyle = BorderStyle.None
+                mycontrol.BorderStyle = BorderStyle.None
             End If
         Next mycontrol
         hideIconToolsMenu()
@@ -432,7 +418,7 @@ notcell:
         End If
         gAllLines.Clear(myDEXUserControl.PanelFormula.BackColor)
 
-        Dim loopNode, myfirstnode, mysecondnode As Control
+        Dim myfirstnode, mysecondnode As Control
         Dim myxnode As XmlNode
         Dim nextseq As String = ""
         Dim myi As Integer
@@ -487,7 +473,7 @@ notcell:
                     ElseIf myfirstnode.Top < mysecondnode.Top Then
                         mylineendy = Int(mysecondnode.Height / 2)
                     ElseIf myfirstnode.Top > mysecondnode.Top + (mysecondnode.Height * 2) Then
-                        mylineendy = Int(myfirstnode.Height) + 5
+                        mylineendy = myfirstnode.Height + 5
                     ElseIf myfirstnode.Top > mysecondnode.Top Then
                         mylineendy = Int(myfirstnode.Height / 2)
                     End If
@@ -496,17 +482,16 @@ notcell:
                     If myfirstnode.Left = mysecondnode.Left Then
                         mylineendx = Int(mysecondnode.Width / 2)
                     ElseIf myfirstnode.Left + myfirstnode.Width < mysecondnode.Left Then
-                        mylineendx = -Int(5)
+                        mylineendx = -5
                     ElseIf myfirstnode.Left < mysecondnode.Left Then
                         mylineendx = Int(mysecondnode.Width / 2)
                     ElseIf myfirstnode.Left > mysecondnode.Left + mysecondnode.Width Then
-                        mylineendx = Int(mysecondnode.Width)
+                        mylineendx = mysecondnode.Width
                     ElseIf myfirstnode.Left > mysecondnode.Left Then
                         mylineendx = Int(myfirstnode.Width / 2)
                     End If
                     gAllLines.DrawLine(myRedPen, myfirstnode.Left + mylinestartx, myfirstnode.Top + mylinestarty, mysecondnode.Left + mylineendx, mysecondnode.Top + mylineendy)
                     myRedPen.Dispose()
-                    mysecondnode = myfirstnode
                 End If
             End If
         Next
@@ -516,8 +501,6 @@ notcell:
             ' position kept in newconnectionx/newconnectiony.
             mylinestartx = Int(mynewconnectcontrol.Width / 2) + 15
             mylinestarty = Int(mynewconnectcontrol.Height / 2)
-            newconnectionx = newconnectionx
-            newconnectiony = newconnectiony
             Dim myBluePen As New Pen(Color.DarkBlue, 2)
             myBluePen.StartCap = System.Drawing.Drawing2D.LineCap.Flat
             myBluePen.EndCap = System.Drawing.Drawing2D.LineCap.ArrowAnchor
@@ -593,20 +576,12 @@ out:
         Dim mySequence As String = ""
         Dim myitem As Control
         Dim myLetter As String
-        Dim myFunctionEndParenth As Integer
-        Dim myFunctionName As String
-        Dim myitembefore As XmlNode
-        Dim myFormulaBlock() As String
         Dim myMidFormula As String
         Dim myi As Integer
         Dim myiconname As String
         Dim mysubelement As Integer
-        Dim mythissubelement As String
-        Dim myconstantmode As Integer
         Dim searchstart, searchend, myConstantFirstCharacterIndex As Integer
         Dim parenthdepth As Integer
-        Dim myconvertelement As String
-        Dim mytext As String
 
         hoverobject = Nothing
 
@@ -639,7 +614,6 @@ out:
         myCount = 0
         mysubelement = 0
         mySequence = ""
-        ReDim myFormulaBlock(0)
         ' The XML document is replaced, so any earlier node references are no longer part of the
         ' diagram.
         myxmlformula = New XmlDocument

@@ -10,8 +10,7 @@ Public Class IconTools
     Private myParentControl As Windows.Forms.Control
     Public Overloads Property Text() As String
         Get
-            Text = ToolStripSplitButtonIconLabel.Text
-            Return Text
+            Return ToolStripSplitButtonIconLabel.Text
         End Get
         Set(ByVal value As String)
             ToolStripSplitButtonIconLabel.Text = value

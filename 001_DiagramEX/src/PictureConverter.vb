@@ -15,11 +15,9 @@ Public Class PictureConverter
    ' This static function provides the functionality to convert 
    ' a System.Drawing.Image to an IPictureDisp.
    Public Overloads Shared Function ImageToPictureDisp(ByVal image As System.Drawing.Image) As IPictureDisp
-      Dim result As IPictureDisp
       ' GetIPictureDispFromPicture is protected in AxHost, so it can be called only from a
       ' subclass such as this one.
-      result = CType(System.Windows.Forms.AxHost.GetIPictureDispFromPicture(CType(image, Object)), IPictureDisp)
-      Return result
+      Return CType(System.Windows.Forms.AxHost.GetIPictureDispFromPicture(image), IPictureDisp)
    End Function
 
 
@@ -34,9 +32,7 @@ Public Class PictureConverter
    ' This static function provides the functionality to convert 
    ' an IPictureDisp to a System.Drawing.Image.
    Public Overloads Shared Function PictureDispToImage(ByVal picture As IPictureDisp) As System.Drawing.Image
-      Dim result As System.Drawing.Image
-      result = (System.Windows.Forms.AxHost.GetPictureFromIPicture(CType(picture, Object)))
-      Return result
+      Return System.Windows.Forms.AxHost.GetPictureFromIPicture(picture)
    End Function
 
 

@@ -43,7 +43,7 @@ Public Class cPickerClass
         End Get
         Set(ByVal value As String)
             If IsNumeric(value) Then
-                m_NumberPicker = value.ToString
+                m_NumberPicker = value
             Else
                 ' Non-numeric input, including an empty string, clears the number.
                 m_NumberPicker = ""
@@ -56,7 +56,7 @@ Public Class cPickerClass
             TextPicker = m_TextPicker
         End Get
         Set(ByVal value As String)
-            m_TextPicker = value.ToString
+            m_TextPicker = value
         End Set
     End Property
 
