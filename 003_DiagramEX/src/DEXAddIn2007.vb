@@ -228,7 +228,7 @@ Public NotInheritable Class DEXAddIn2007
             myTaskPanel.passactivecell = Target
             myTaskPanel.passcurrentx = myTaskPanel.passactivecell.Row
             myTaskPanel.passcurrenty = myTaskPanel.passactivecell.Column
-            myTaskPanel.passWorkSheet = CType(CType(myTaskPanel.passactivecell.Application, Microsoft.Office.Interop.Excel._Application).ActiveSheet, Microsoft.Office.Interop.Excel.Worksheet)
+            myTaskPanel.passWorkSheet = CType(myTaskPanel.passactivecell.Application.ActiveSheet, Microsoft.Office.Interop.Excel.Worksheet)
 
             myTaskPanel.passhovercode()
         End If
@@ -238,55 +238,55 @@ Public NotInheritable Class DEXAddIn2007
     Private Sub Application_WorkbookNewSheet(ByVal Wb As Microsoft.Office.Interop.Excel.Workbook, ByVal Sh As Object) Handles Application.WorkbookNewSheet
 
         Dim newExcel As Microsoft.Office.Interop.Excel.Application
-        newExcel = CType(Wb, Microsoft.Office.Interop.Excel._Workbook).Application
+        newExcel = Wb.Application
         ' A chart sheet has no active cell, so the pane has no cell to follow.
-        If CType(newExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell Is Nothing Then Exit Sub
-        CType(newExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell.Activate()
+        If newExcel.ActiveCell Is Nothing Then Exit Sub
+        newExcel.ActiveCell.Activate()
         myExcel = newExcel
 
         myTaskPanel.passExcel = myExcel
-        Application_SheetSelectionChange(CType(myExcel, Microsoft.Office.Interop.Excel._Application).ActiveSheet, CType(myExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell)
+        Application_SheetSelectionChange(myExcel.ActiveSheet, myExcel.ActiveCell)
 
     End Sub
 
     Private Sub Application_NewWorkbook(ByVal Wb As Microsoft.Office.Interop.Excel.Workbook) Handles Application.NewWorkbook
 
         Dim newExcel As Microsoft.Office.Interop.Excel.Application
-        newExcel = CType(Wb, Microsoft.Office.Interop.Excel._Workbook).Application
-        If CType(newExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell Is Nothing Then Exit Sub
-        CType(newExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell.Activate()
+        newExcel = Wb.Application
+        If newExcel.ActiveCell Is Nothing Then Exit Sub
+        newExcel.ActiveCell.Activate()
         myExcel = newExcel
 
         myTaskPanel.passExcel = myExcel
-        myTaskPanel.passactivecell = CType(myExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell
+        myTaskPanel.passactivecell = myExcel.ActiveCell
 
-        Application_SheetSelectionChange(CType(myExcel, Microsoft.Office.Interop.Excel._Application).ActiveSheet, CType(myExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell)
+        Application_SheetSelectionChange(myExcel.ActiveSheet, myExcel.ActiveCell)
 
     End Sub
 
     Private Sub Application_WorkbookOpen(ByVal Wb As Microsoft.Office.Interop.Excel.Workbook) Handles Application.WorkbookOpen
         Dim newExcel As Microsoft.Office.Interop.Excel.Application
-        newExcel = CType(Wb, Microsoft.Office.Interop.Excel._Workbook).Application
-        If CType(newExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell Is Nothing Then Exit Sub
-        CType(newExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell.Activate()
+        newExcel = Wb.Application
+        If newExcel.ActiveCell Is Nothing Then Exit Sub
+        newExcel.ActiveCell.Activate()
         myExcel = newExcel
 
         myTaskPanel.passExcel = myExcel
-        myTaskPanel.passactivecell = CType(myExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell
+        myTaskPanel.passactivecell = myExcel.ActiveCell
 
-        Application_SheetSelectionChange(CType(myExcel, Microsoft.Office.Interop.Excel._Application).ActiveSheet, CType(myExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell)
+        Application_SheetSelectionChange(myExcel.ActiveSheet, myExcel.ActiveCell)
     End Sub
 
     Private Sub Application_WorkbookActivate(ByVal Wb As Microsoft.Office.Interop.Excel.Workbook) Handles Application.WorkbookActivate
         Dim newExcel As Microsoft.Office.Interop.Excel.Application
-        newExcel = CType(Wb, Microsoft.Office.Interop.Excel._Workbook).Application
-        If CType(newExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell Is Nothing Then Exit Sub
-        CType(newExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell.Activate()
+        newExcel = Wb.Application
+        If newExcel.ActiveCell Is Nothing Then Exit Sub
+        newExcel.ActiveCell.Activate()
         myExcel = newExcel
         myTaskPanel.passExcel = myExcel
-        myTaskPanel.passactivecell = CType(myExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell
+        myTaskPanel.passactivecell = myExcel.ActiveCell
 
-        Application_SheetSelectionChange(CType(myExcel, Microsoft.Office.Interop.Excel._Application).ActiveSheet, CType(myExcel, Microsoft.Office.Interop.Excel._Application).ActiveCell)
+        Application_SheetSelectionChange(myExcel.ActiveSheet, myExcel.ActiveCell)
 
     End Sub
 

@@ -9,22 +9,11 @@ Namespace Microsoft.Office.Interop.Excel
         xlA1 = 1
     End Enum
 
-    Public Interface _Application
-        ReadOnly Property ActiveSheet As Worksheet
-        ReadOnly Property ActiveCell As Range
-    End Interface
-
-    Public Interface _Workbook
-        ReadOnly Property Application As Application
-    End Interface
-
     Public Interface _Worksheet
         Sub Activate()
     End Interface
 
     Public Class Application
-        Implements _Application
-
         Public Event SheetSelectionChange(Sh As Object, Target As Range)
         Public Event WorkbookNewSheet(Wb As Workbook, Sh As Object)
         Public Event NewWorkbook(Wb As Workbook)
@@ -49,7 +38,7 @@ Namespace Microsoft.Office.Interop.Excel
             _ActiveWorkbook = Workbooks.NewBook()
         End Sub
 
-        Public ReadOnly Property ActiveSheet As Worksheet Implements _Application.ActiveSheet
+        Public ReadOnly Property ActiveSheet As Worksheet
             Get
                 Return ActiveWorkbook.ActiveSheet
             End Get
@@ -61,7 +50,7 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
-        Public ReadOnly Property ActiveCell As Range Implements _Application.ActiveCell
+        Public ReadOnly Property ActiveCell As Range
             Get
                 Return Selection(1, 1)
             End Get
@@ -182,8 +171,7 @@ Namespace Microsoft.Office.Interop.Excel
     End Class
 
     Public Class Workbook
-        Implements _Workbook
-        Public ReadOnly Property Application As Application Implements _Workbook.Application
+        Public ReadOnly Property Application As Application
         Public ReadOnly Property Name As String
         Public ReadOnly Property Worksheets As Sheets
         Public ReadOnly Property Names As New Names
