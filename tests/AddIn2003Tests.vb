@@ -4,7 +4,7 @@ Imports Xunit.Sdk
 Namespace DiagramEX.Tests
 
     ''' <summary>
-    ''' The Excel 2003 add-in in the stand-in Excel (jobs 19-21): its DiagramEX command bar and its pane
+    ''' The Excel 2003 add-in in the stand-in Excel: its DiagramEX command bar and its pane
     ''' window. Tests run by name, so closing Excel comes last.
     ''' </summary>
     <Trait("Host", "2003")>

@@ -3,7 +3,7 @@ Imports Microsoft.Office.Interop
 Namespace DiagramEX.Tests
 
     ''' <summary>
-    ''' The Excel 2007 add-in in the stand-in Excel (jobs 15-17): the ribbon's DiagramEX toggle, the
+    ''' The Excel 2007 add-in in the stand-in Excel: the ribbon's DiagramEX toggle, the
     ''' saved pane height and the pane following workbook and sheet changes.
     ''' </summary>
     Public Class AddIn2007Tests

@@ -3,11 +3,11 @@ Imports Microsoft.Office.Interop
 Namespace DiagramEX.Tests
 
     ''' <summary>
-    ''' The jobs whose code came with the first commit, run in the stand-in Excel 2007 through the pane:
-    ''' the Cell item's pick, names list and Cell Reference Wizard, the Constant item's Calendar and
-    ''' Keyboard, Shrink and Grow, the Help entries and the hide notice.
+    ''' The pane's pickers, zoom and notices in the stand-in Excel 2007: the Cell item's pick, names
+    ''' list and Cell Reference Wizard, the Constant item's Calendar and Keyboard, Shrink and Grow, the
+    ''' Help entries and the hide notice.
     ''' </summary>
-    Public Class ExistingJobsTests
+    Public Class PaneTests
         Private ReadOnly Host As ExcelHost.HostWindow = Harness.StartExcel("2007")
         Private ReadOnly Xl As Excel.Application = Host.Application
         Private ReadOnly Pane As DEXUserControl = Host.AddIn.myTaskPanel
