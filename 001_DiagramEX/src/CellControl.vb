@@ -140,7 +140,7 @@ Public Class CellControl
             For j As Integer = 0 To mytoolstrip.Items.Count - 1
                 mytoolstrip.Items.Item(j).Height = mytoolstrip.Items.Item(j).Height * (value / 100)
                 mytoolstrip.Items.Item(j).Width = mytoolstrip.Items.Item(j).Width * (value / 100)
-                Dim myFont As New Font(mytoolstrip.Items.Item(j).Font.Name.ToString, mytoolstrip.Items.Item(j).Font.Size * (value / 100))
+                Dim myFont As New Font(mytoolstrip.Items.Item(j).Font.Name, mytoolstrip.Items.Item(j).Font.Size * (value / 100))
                 mytoolstrip.Items.Item(j).Font = myFont
             Next
         End If

@@ -193,7 +193,7 @@ Public Class ConstantControl
 
         Dim myfont As System.Drawing.Font
         ' Only the name and size carry over. Style and unit reset to Regular and Point.
-        myfont = New System.Drawing.Font(mycontrol.Font.Name.ToString, CSng(mycontrol.Font.Size * (value / 100)))
+        myfont = New System.Drawing.Font(mycontrol.Font.Name, CSng(mycontrol.Font.Size * (value / 100)))
         mycontrol.Font = myfont
 
         'If the type if iconTools then call the sizing method
@@ -212,7 +212,7 @@ Public Class ConstantControl
             ' Every item is cast to ToolStripDropDownButton. ToolStripPicker holds only that
             ' button.
             For Each myIcons In myToolStrip.Items
-                myfont = New System.Drawing.Font(myIcons.Font.Name.ToString, CSng(myIcons.Font.Size * (value / 100)))
+                myfont = New System.Drawing.Font(myIcons.Font.Name, CSng(myIcons.Font.Size * (value / 100)))
                 myIcons.Font = myfont
             Next myIcons
         End If

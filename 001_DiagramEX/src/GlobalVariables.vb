@@ -54,7 +54,7 @@ Module GlobalVariables
     Public Function ConvertR1C1ToCell(ByVal row As Integer, ByVal col As Integer) As String
         Dim r As Excel.Range
         r = myWorkSheet.Range("A1").Offset(row - 1, col - 1)
-        Return r.Address.ToString
+        Return r.Address
     End Function
 
     ''' <summary>
@@ -141,13 +141,13 @@ out:
         mysequence = ""
         For Each myxnode In myxmlformula.FirstChild.ChildNodes
             If myxnode.Attributes("Type").Value.ToLower = "start.ico" Then
-                mysequence = myxnode.Attributes("Next").Value.ToString
+                mysequence = myxnode.Attributes("Next").Value
                 Exit For
             End If
         Next
         'Test all connect items are connected.
         For Each myxnode In myxmlformula.FirstChild.ChildNodes
-            If myxnode.Attributes("Next").Value.ToString = "" Then
+            If myxnode.Attributes("Next").Value = "" Then
                 If myxnode.Attributes("Type").Value.ToLower <> "end.ico" Then
                     MsgBox("All items must be connected.  Connect the [" & myxnode.Attributes("Type").Value.Replace(".ico", "") & " Item] into flow of the formula and try again", , "Can not validate")
                     Exit Function
@@ -165,7 +165,7 @@ out:
                 Exit Function
             End If
             For Each myxnode In myxmlformula.FirstChild.ChildNodes
-                If myxnode.Attributes("Sequence").Value.ToString = mysequence Then
+                If myxnode.Attributes("Sequence").Value = mysequence Then
                     Select Case myxnode.Attributes("Type").Value.ToLower
                         Case "constant.ico"
                             If myxnode.Attributes("Value").Value = "" Then
@@ -222,7 +222,7 @@ out:
                         Case Else
                             MsgBox(myxnode.Attributes("Type").Value.ToLower)
                     End Select
-                    mysequence = myxnode.Attributes("Next").Value.ToString
+                    mysequence = myxnode.Attributes("Next").Value
                     Exit For
                 End If
             Next myxnode
@@ -298,7 +298,7 @@ out:
         ' An empty cell is shown as "= " so it is parsed as a formula rather than as a blank
         ' constant.
         If mystandardformula = "" Then mystandardformula = "= "
-        myRangeAddress = Strings.Replace(myrng.Address.ToString, "$", "")
+        myRangeAddress = Strings.Replace(myrng.Address, "$", "")
         ' The formula list is reset only when the cell address changes; the address is compared
         ' without "$".
         If myDEXUserControl.ToolStripLabelCell.Text <> myRangeAddress Then
@@ -430,13 +430,13 @@ notcell:
             mysecondnode = Nothing
 
             If Not myxnode.Attributes("Next").Value = "" Then
-                nextseq = myxnode.Attributes("Next").Value.ToString
+                nextseq = myxnode.Attributes("Next").Value
 
                 For myi = 0 To myDEXUserControl.PanelFormula.Controls.Count - 1
                     If myDEXUserControl.ToolStripFormula.GetType IsNot myDEXUserControl.PanelFormula.Controls(myi).GetType Then
                         ' Control Tag holds the item's Sequence, which links XML nodes to
                         ' controls; ToolStripFormula is skipped by type.
-                        If myDEXUserControl.PanelFormula.Controls(myi).Tag = myxnode.Attributes("Sequence").Value.ToString Then
+                        If myDEXUserControl.PanelFormula.Controls(myi).Tag = myxnode.Attributes("Sequence").Value Then
                             myfirstnode = myDEXUserControl.PanelFormula.Controls(myi)
                             Exit For
                         End If

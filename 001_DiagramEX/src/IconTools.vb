@@ -125,7 +125,7 @@ Public Class IconTools
         mycontrol.Width = mycontrol.Width * (value / 100)
         mycontrol.Left = mycontrol.Left * (value / 100)
         mycontrol.Top = mycontrol.Top * (value / 100)
-        Dim myfont As System.Drawing.Font = New System.Drawing.Font(ToolStripSplitButtonIconLabel.Font.Name.ToString, ToolStripSplitButtonIconLabel.Font.Size * (value / 100))
+        Dim myfont As System.Drawing.Font = New System.Drawing.Font(ToolStripSplitButtonIconLabel.Font.Name, ToolStripSplitButtonIconLabel.Font.Size * (value / 100))
         ToolStripSplitButtonIconLabel.Font = myfont
     End Sub
 End Class
