@@ -124,8 +124,9 @@ Public Class DEXUserControl
             hoverobject = sender
             If GetAttributeValue(hoverobject.Tag.ToString, "Type").ToString.ToLower = "cell.ico" Then
                 myvalue = GetAttributeValue(hoverobject.Tag.ToString, "Value").ToString
-                ' A cell icon with no address yet has nothing to highlight.
-                If myvalue = "" Then
+                ' A cell icon whose text is no range yet (empty or a partial address) has nothing
+                ' to highlight, so ColorRange only ever holds a range.
+                If Not iscell(myvalue) Then
                     Exit Sub
                 End If
 
