@@ -55,7 +55,12 @@ Public Class CellControl
 #End Region
 
     Private Sub MyIcon_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles PanelCellHolder.MouseHover, ToolStripTextBoxReference.MouseHover, ToolStripButtonReference.MouseHover, ToolStripCellRef.MouseHover
+        Dim typing As Boolean = ToolStripTextBoxReference.Focused
         RaiseEvent MouseHover(Me, e)
+        ' The handler gives this control a new border. Mono rebuilds a UserControl's windows for
+        ' that, so the reference box loses the focus while the user types in it; Windows keeps it.
+        ' The box takes it back.
+        If typing Then ToolStripTextBoxReference.Focus()
     End Sub
 
     Property Text() As String
